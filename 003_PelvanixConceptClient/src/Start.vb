@@ -1,0 +1,63 @@
+Option Strict On
+
+Imports Pelvanix.Concept.Client.ApplicationFramework
+Imports Pelvanix.Concept.Client.PelvanixWS
+Imports System.IO
+
+Module Start
+
+    ''' <summary>
+    ''' Exceptions that escape Application.Run end the program here, and it is not restarted.
+    ''' </summary>
+    <STAThread()> Public Sub Main()
+        Dim sp As MainForm = New MainForm
+        Try
+            Application.Run(sp)
+        Catch ex As Exception
+            ' Nested Try so that a failure closing the splash or exporting settings still reaches
+            ' the error dialog.
+            Try
+                sp.splash.Close()
+                ' This path must match the one deleted in OnUnhandledError.
+                sp.ExportConfigurationSettings(Path.GetTempPath() & "\Concept Configuration Settings.xml")
+            Catch
+            End Try
+            Start.OnUnhandledError(sp, ex)
+        End Try
+    End Sub
+    Public Sub OnUnhandledError(ByVal sender As Object, ByVal ex As Exception)
+        Dim eForm As ErrorForm = New ErrorForm
+        Dim ws As PelvanixWebService = New PelvanixWebService
+        eForm.Exception = ex
+        eForm.ShowDialog()
+
+        ' The report checkbox starts checked, so a report is sent unless the user clears it.
+        If eForm.SendErrorReport Then
+
+            ' Send failures are swallowed so that the exit below always runs.
+            Try
+                'Send the error
+                ws.SendMail("Concept Error Report", ex.ToString, "errorreport@vendor.example", "errorreport@vendor.example")
+            Catch
+            End Try
+
+            Try
+            Catch
+            End Try
+
+            Try
+            Catch
+            End Try
+
+            Try
+                ' The exported settings file is removed only when a report was chosen, and is left
+                ' in the temp folder otherwise.
+                File.Delete(Path.GetTempPath() & "\Concept Configuration Settings.xml")
+            Catch
+            End Try
+
+        End If
+        'Shortcut the closing event to speed up process exit time
+        Application.Exit()
+    End Sub
+End Module
