@@ -26,7 +26,7 @@ Public Class BookingDialog
 
         ' Regular matches the state button the designer leaves checked.
         BookingCore = New Booking
-        BookingCore.Type = Booking.BookingType.Regular
+        BookingCore.Type = Booking.BookingType.Booking
 
         InitializeData()
 
@@ -590,7 +590,7 @@ Public Class BookingDialog
                 If CType(Me.UltraToolbarsManager1.Tools("Hold"), Infragistics.Win.UltraWinToolbars.StateButtonTool).Checked Then
                     .Type = Booking.BookingType.Hold
                 Else
-                    .Type = Booking.BookingType.Regular
+                    .Type = Booking.BookingType.Booking
                     .Status = Me.cmbStatus.SelectedItem
                 End If
 

@@ -319,8 +319,8 @@ Public Class BookingExplorer
                 xf = New Xpo.GroupOperator(Xpo.GroupOperatorType.And, New Xpo.BinaryOperator() {rf2, lf2})
             End If
 
-            Dim resFilter As New Xpo.BinaryOperator("Type", Objects.Bookings.Booking.BookingType.Reservation)
-            Dim appFilter As New Xpo.BinaryOperator("Type", Objects.Bookings.Booking.BookingType.Appointment)
+            Dim resFilter As New Xpo.BinaryOperator("Type", Objects.Bookings.Booking.BookingType.Booking)
+            Dim appFilter As New Xpo.BinaryOperator("Type", Objects.Bookings.Booking.BookingType.Hold)
             Dim tf As New Xpo.GroupOperator(Xpo.GroupOperatorType.Or, New Xpo.BinaryOperator() {resFilter, appFilter})
             If Me.CurrentSection Is Nothing Then
                 sf = Nothing

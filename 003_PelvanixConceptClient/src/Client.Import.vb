@@ -269,7 +269,7 @@ Public Class Import
         Dim g As Guests.Guest
 
         g = CType(Repository.GuestCollection.Lookup(Me.GuidXref(dr.Item("ContactID"))), Guests.Guest)
-        b.Type = Bookings.Booking.BookingType.Reservation
+        b.Type = Bookings.Booking.BookingType.Booking
         With b
             .Created = Now()
             .Guest = g

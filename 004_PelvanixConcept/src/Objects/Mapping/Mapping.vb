@@ -66,8 +66,8 @@ Namespace Objects.Mapping
         ''' seven more rather than replacing the existing ones.
         ''' </summary>
         Public Sub SetDefaultSchedule()
-            ' Every schedule is built with the parent outlet, so the outlet must be assigned
-            ' first.
+            ' The parent outlet's schedule stands in for a disabled day, so the outlet must be
+            ' assigned first.
             If Me.ParentOutlet Is Nothing Then
                 Throw New Exception("Parent Outlet is not set.")
             End If
@@ -79,35 +79,34 @@ Namespace Objects.Mapping
 
             'monday
             Dim monday As New RegularSchedule("Monday", 1, False, True, _
-                startTime, endTime, Nothing, Me.ParentOutlet)
+                startTime, endTime, Me, Nothing)
 
             'tuesday
             Dim tuesday As New RegularSchedule("Tuesday", 2, False, True, _
-                startTime, endTime, Nothing, Me.ParentOutlet)
+                startTime, endTime, Me, Nothing)
 
             'wednesday
             Dim wednesday As New RegularSchedule("Wednesday", 3, False, True, _
-                startTime, endTime, Nothing, Me.ParentOutlet)
+                startTime, endTime, Me, Nothing)
 
             'thursday
             Dim thursday As New RegularSchedule("Thursday", 4, False, True, _
-                startTime, endTime, Nothing, Me.ParentOutlet)
+                startTime, endTime, Me, Nothing)
 
             'friday
             Dim friday As New RegularSchedule("Friday", 5, False, True, _
-                startTime, endTime, Nothing, Me.ParentOutlet)
+                startTime, endTime, Me, Nothing)
 
             'saturday
             Dim saturday As New RegularSchedule("Saturday", 6, False, True, _
-                startTime, endTime, Nothing, Me.ParentOutlet)
+                startTime, endTime, Me, Nothing)
 
             'sunday
             Dim sunday As New RegularSchedule("Sunday", 7, False, True, _
-                startTime, endTime, Nothing, Me.ParentOutlet)
+                startTime, endTime, Me, Nothing)
 
-            ' Added in Monday-to-Sunday order, while the constructors number them 1 to 7 and
-            ' DateTime.DayOfWeek counts Sunday as 0. GetScheduleForDate looks entries up by
-            ' position, so this order matters.
+            ' Added in Monday-to-Sunday order, as the constructors number them 1 to 7.
+            ' GetScheduleForDate looks entries up by position, so this order matters.
             Me.RegularSchedule.Add(monday)
             Me.RegularSchedule.Add(tuesday)
             Me.RegularSchedule.Add(wednesday)
@@ -132,10 +131,9 @@ Namespace Objects.Mapping
         ''' when no holiday date matches.
         ''' </summary>
         Public Function GetScheduleForDate(ByVal [date] As Date) As ISchedule
-            ' DayOfWeek runs from 0 for Sunday to 6 for Saturday. A Wednesday gives 3, which is
-            ' used as a position in the collection, not matched against the day number stored in a
-            ' RegularSchedule.
-            Dim dayOfWeek As Integer = CInt([date].DayOfWeek)
+            ' DayOfWeek runs from 0 for Sunday to 6 for Saturday; the collection runs from Monday
+            ' to Sunday, so a Wednesday gives position 2.
+            Dim dayOfWeek As Integer = (CInt([date].DayOfWeek) + 6) Mod 7
             Dim schedule As HolidaySchedule = Nothing
             ' The collection must hold an entry at that position, so its order decides which
             ' weekday is found.
@@ -146,10 +144,10 @@ Namespace Objects.Mapping
                 rschedule = DirectCast(Me.ParentOutlet.RegularSchedule.Object(dayOfWeek), RegularSchedule)
             End If
 
-            ' Dates must be equal including the time part. Only the first match is used, so a
-            ' later duplicate for the same date is ignored.
+            ' Only the date part is compared. Only the first match is used, so a later duplicate
+            ' for the same date is ignored.
             For Each hschedule As HolidaySchedule In Me.HolidaySchedule
-                If hschedule.Date = [date] Then
+                If hschedule.Date.Date = [date].Date Then
                     schedule = hschedule
                     Exit For
                 End If
@@ -159,7 +157,7 @@ Namespace Objects.Mapping
             ' when the day is disabled. A section without an outlet throws in those cases.
             If schedule Is Nothing Then
                 For Each hschedule As HolidaySchedule In Me.ParentOutlet.HolidaySchedule
-                    If hschedule.Date = [date] Then
+                    If hschedule.Date.Date = [date].Date Then
                         schedule = hschedule
                         Exit For
                     End If
@@ -179,8 +177,7 @@ Namespace Objects.Mapping
         ''' </summary>
         Public Function ToXml() As String
             ' Children are inserted with WriteRaw, unescaped, so each child's ToXml must return a
-            ' well-formed element. OID is written first because FromXml relies on it preceding
-            ' nested OIDs.
+            ' well-formed element.
             Dim sw As New System.IO.StringWriter
             Dim tw As New Xml.XmlTextWriter(sw)
             tw.Formatting = Xml.Formatting.Indented
@@ -239,20 +236,19 @@ Namespace Objects.Mapping
             doc.XmlResolver = Nothing
             doc.LoadXml(value)
             Dim sectionNode As Xml.XmlNode = doc.ChildNodes(0) 'select the section node.
-            ' "//OID" returns the first OID in document order. It is the section's own only
-            ' because ToXml writes it before any nested element.
-            Dim node As Xml.XmlNode = doc.SelectSingleNode("//OID")
+            ' Only the section's own child elements are read, never those of nested elements.
+            Dim node As Xml.XmlNode = sectionNode.SelectSingleNode("OID")
             ' New Guid throws FormatException if the text is not a valid GUID.
             If node IsNot Nothing Then Me.OID = New Guid(node.InnerText)
-            ' When the section has no Name element, this picks up the first Name of a nested
-            ' element instead.
-            node = doc.SelectSingleNode("//Name")
+            node = sectionNode.SelectSingleNode("Name")
             If node IsNot Nothing Then Me.Name = node.InnerText
+            node = sectionNode.SelectSingleNode("BookingInterval")
+            If node IsNot Nothing Then Me.BookingInterval = CInt(node.InnerText)
+            node = sectionNode.SelectSingleNode("TurnTime")
+            If node IsNot Nothing Then Me.TurnTime = CInt(node.InnerText)
 
             'tables
-            node = doc.SelectSingleNode("//Tables")
-            ' Only OID, Name and tables are read back. BookingInterval, TurnTime and both
-            ' schedules keep their current values.
+            node = sectionNode.SelectSingleNode("Tables")
             If node IsNot Nothing Then
                 Dim tab As Table
                 Dim n As Xml.XmlNode
@@ -264,6 +260,18 @@ Namespace Objects.Mapping
                     Me.TableCollection.Add(tab)
                 Next
             End If
+
+            'schedules
+            For Each n As Xml.XmlNode In sectionNode.SelectNodes("RegularSchedule/Schedule")
+                Dim rs As New RegularSchedule()
+                rs.FromXml(n.OuterXml)
+                Me.RegularSchedule.Add(rs)
+            Next
+            For Each n As Xml.XmlNode In sectionNode.SelectNodes("HolidaySchedule/Schedule")
+                Dim hs As New HolidaySchedule()
+                hs.FromXml(n.OuterXml)
+                Me.HolidaySchedule.Add(hs)
+            Next
         End Sub
 #End Region
 
@@ -416,20 +424,30 @@ Namespace Objects.Mapping
             doc.XmlResolver = Nothing
             doc.LoadXml(value)
             Dim outletNode As Xml.XmlNode = doc.ChildNodes(0) 'select the outlet node.
-            ' Same first-match rule as Section.FromXml. Only OID, Name and sections are read back;
-            ' the outlet's own schedules are not.
-            Dim node As Xml.XmlNode = doc.SelectSingleNode("//OID")
+            ' As in Section.FromXml, only the outlet's own child elements are read.
+            Dim node As Xml.XmlNode = outletNode.SelectSingleNode("OID")
             If node IsNot Nothing Then Me.OID = New Guid(node.InnerText)
-            node = doc.SelectSingleNode("//Name")
+            node = outletNode.SelectSingleNode("Name")
             If node IsNot Nothing Then Me.Name = node.InnerText
 
+            'schedules
+            For Each n As Xml.XmlNode In outletNode.SelectNodes("RegularSchedule/Schedule")
+                Dim rs As New RegularSchedule()
+                rs.FromXml(n.OuterXml)
+                Me.RegularSchedule.Add(rs)
+            Next
+            For Each n As Xml.XmlNode In outletNode.SelectNodes("HolidaySchedule/Schedule")
+                Dim hs As New HolidaySchedule()
+                hs.FromXml(n.OuterXml)
+                Me.HolidaySchedule.Add(hs)
+            Next
+
             'sections
-            node = doc.SelectSingleNode("//Sections")
+            node = outletNode.SelectSingleNode("Sections")
             If node IsNot Nothing Then
                 Dim sect As Section
                 Dim n As Xml.XmlNode
-                ' Each section is reparsed alone, so its "//" lookups cannot reach sibling
-                ' sections.
+                ' Each section is reparsed alone.
                 For Each n In node.ChildNodes
                     sect = New Section()
                     sect.FromXml(n.OuterXml)
@@ -550,7 +568,6 @@ Namespace Objects.Mapping
             tw.WriteStartElement("Location")
 
             With Me
-                ' Written first so that "//OID" in FromXml finds the location's own key.
                 tw.WriteElementString("OID", .OID.ToString())
                 If .Name <> String.Empty Then
                     tw.WriteElementString("Name", .Name)
@@ -579,13 +596,13 @@ Namespace Objects.Mapping
             doc.XmlResolver = Nothing
             doc.LoadXml(value)
             Dim outletNode As Xml.XmlNode = doc.ChildNodes(0) 'select the location node.
-            Dim node As Xml.XmlNode = doc.SelectSingleNode("//OID")
+            Dim node As Xml.XmlNode = outletNode.SelectSingleNode("OID")
             If node IsNot Nothing Then Me.OID = New Guid(node.InnerText)
-            node = doc.SelectSingleNode("//Name")
+            node = outletNode.SelectSingleNode("Name")
             If node IsNot Nothing Then Me.Name = node.InnerText
 
             'outlets
-            node = doc.SelectSingleNode("//Outlets")
+            node = outletNode.SelectSingleNode("Outlets")
             If node IsNot Nothing Then
                 Dim sect As Outlet
                 Dim n As Xml.XmlNode

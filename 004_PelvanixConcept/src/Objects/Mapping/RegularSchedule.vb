@@ -104,12 +104,33 @@ Namespace Objects.Mapping
                 ' culture, so the text depends on the machine's culture settings.
                 xtw.WriteElementString("OpeningTime", .OpeningTime.ToShortTimeString)
                 xtw.WriteElementString("ClosingTime", .ClosingTime.ToShortTimeString)
+                xtw.WriteElementString("Date", XmlConvert.ToString(.Date, "yyyy-MM-dd"))
             End With
             xtw.WriteEndElement()
             ' Flush pushes buffered output into the StringWriter before it is read.
             xtw.Flush()
             Return sw.ToString
         End Function
+
+        ''' <summary>
+        ''' Reads back what ToXml writes; elements that are missing keep their current values.
+        ''' </summary>
+        Public Sub FromXml(ByVal value As String)
+            Dim doc As New XmlDocument
+            doc.XmlResolver = Nothing
+            doc.LoadXml(value)
+            For Each node As XmlNode In doc.DocumentElement.ChildNodes
+                Select Case node.Name
+                    Case "OID" : Me.Oid = New Guid(node.InnerText)
+                    Case "Name" : Me.Name = node.InnerText
+                    Case "Note" : Me.Note = node.InnerText
+                    Case "IsOpen" : Me.IsOpen = node.InnerText
+                    Case "OpeningTime" : Me.OpeningTime = Date.Parse(node.InnerText)
+                    Case "ClosingTime" : Me.ClosingTime = Date.Parse(node.InnerText)
+                    Case "Date" : Me.Date = XmlConvert.ToDateTime(node.InnerText, "yyyy-MM-dd")
+                End Select
+            Next
+        End Sub
 
     End Class
 
@@ -201,8 +222,7 @@ Namespace Objects.Mapping
 
 
         ''' <summary>
-        ''' Neither Sequence nor Enabled is written, so this XML has the same shape as a
-        ''' HolidaySchedule export.
+        ''' Same shape as a HolidaySchedule export, with Sequence and Enabled where it has Date.
         ''' </summary>
         Public Function ToXml() As String
             Dim sw As New StringWriter
@@ -221,11 +241,34 @@ Namespace Objects.Mapping
                 xtw.WriteElementString("IsOpen", .IsOpen)
                 xtw.WriteElementString("OpeningTime", .OpeningTime.ToShortTimeString)
                 xtw.WriteElementString("ClosingTime", .ClosingTime.ToShortTimeString)
+                xtw.WriteElementString("Sequence", .Sequence)
+                xtw.WriteElementString("Enabled", .Enabled)
             End With
             xtw.WriteEndElement()
             xtw.Flush()
             Return sw.ToString
         End Function
+
+        ''' <summary>
+        ''' Reads back what ToXml writes; elements that are missing keep their current values.
+        ''' </summary>
+        Public Sub FromXml(ByVal value As String)
+            Dim doc As New XmlDocument
+            doc.XmlResolver = Nothing
+            doc.LoadXml(value)
+            For Each node As XmlNode In doc.DocumentElement.ChildNodes
+                Select Case node.Name
+                    Case "OID" : Me.Oid = New Guid(node.InnerText)
+                    Case "Name" : Me.Name = node.InnerText
+                    Case "Note" : Me.Note = node.InnerText
+                    Case "IsOpen" : Me.IsOpen = node.InnerText
+                    Case "OpeningTime" : Me.OpeningTime = Date.Parse(node.InnerText)
+                    Case "ClosingTime" : Me.ClosingTime = Date.Parse(node.InnerText)
+                    Case "Sequence" : Me.Sequence = node.InnerText
+                    Case "Enabled" : Me.Enabled = node.InnerText
+                End Select
+            Next
+        End Sub
 
     End Class
 
