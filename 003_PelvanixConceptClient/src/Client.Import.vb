@@ -157,7 +157,7 @@ Public Class Import
     End Sub
 
     Private Sub ConvertGuest(ByVal dr As DataRow)
-        Dim g As New Guests.Guest
+        Dim g As New Objects.Guests.Guest
         With g
             'map data from dataset to guest
             If Not (IsDBNull(dr.Item("LastName"))) Then
@@ -183,7 +183,7 @@ Public Class Import
             End If
 
             If Not (String.IsNullOrEmpty(strPhone)) Then
-                Dim tel As New Guests.Telephone
+                Dim tel As New Objects.Guests.Telephone
                 ' PhoneNumber keeps only the characters left after removing brackets, dashes and
                 ' spaces, while DisplayAs keeps the formatted text. For example, area "555" with
                 ' "123-4567" shows as "(555) 123-4567" and is stored as "5551234567".
@@ -197,13 +197,13 @@ Public Class Import
 
 
             If Not (IsDBNull(dr.Item("Email"))) Then
-                Dim Email As New Guests.Email
+                Dim Email As New Objects.Guests.Email
                 Email.Address = dr.Item("Email")
                 Email.Label = "E-mail"
                 g.EmailCollection.Add(Email)
             End If
 
-            Dim Address As New Guests.Address
+            Dim Address As New Objects.Guests.Address
             With Address
                 If Not (IsDBNull(dr.Item("HomeAddress1"))) Then
                     .Street = dr.Item("HomeAddress1")
@@ -266,9 +266,9 @@ Public Class Import
     Private Function ConvertReservation(ByVal dr As DataRow) As String
 
         Dim b As New Pelvanix.Concept.Objects.Bookings.Booking
-        Dim g As Guests.Guest
+        Dim g As Objects.Guests.Guest
 
-        g = CType(Repository.GuestCollection.Lookup(Me.GuidXref(dr.Item("ContactID"))), Guests.Guest)
+        g = CType(Repository.GuestCollection.Lookup(Me.GuidXref(dr.Item("ContactID"))), Objects.Guests.Guest)
         b.Type = Bookings.Booking.BookingType.Booking
         With b
             .Created = Now()

@@ -32,7 +32,7 @@ Public Class ImportSectionMapping
         Me.gridSectionMapping.DataSource = dsReservationPro.Tables(0)
 
         ' Only the first outlet of the first location supplies the choices.
-        Dim location As Mapping.Location = CType(Mapping.LocationCollection.Object(0), Mapping.Location)
+        Dim location As Mapping.Location = CType(Repository.LocationCollection.Object(0), Mapping.Location)
         Dim outlet As Mapping.Outlet = CType(location.OutletCollection.Object(0), Mapping.Outlet)
         Dim sec As Mapping.Section
 

@@ -1,17 +1,17 @@
 Imports Pelvanix.Concept.Objects
 
 Partial Public Class KeyDateEdit
-    Public KeyDate As Guests.KeyDate
+    Public KeyDate As Objects.Guests.KeyDate
     Public Sub New()
         MyBase.New()
         InitializeComponent()
         ' Replaces the designer's zero-tick default date; the annual box stays checked from
         ' its designer default.
         dateDate.DateTime = System.DateTime.Today
-        KeyDate = New Guests.KeyDate
+        KeyDate = New Objects.Guests.KeyDate
         Me.Text = "Add New Important Date"
     End Sub
-    Public Sub New(ByRef Value As Guests.KeyDate)
+    Public Sub New(ByRef Value As Objects.Guests.KeyDate)
         MyBase.New()
         InitializeComponent()
         ' Keeps the caller's object itself, so OK writes the edits straight into it, while

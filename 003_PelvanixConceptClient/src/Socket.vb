@@ -170,7 +170,7 @@ Public Class AsynchronousSocketListener
                 MaxCount = 10
                 CurCount = 0
                 Result.Append("<GuestCollection>")
-                For Each guest As Guests.Guest In ada
+                For Each guest As Objects.Guests.Guest In ada
                     CurCount += 1
                     Result.Append(guest.ToXmlLight)
                     If CurCount = MaxCount Then
@@ -185,7 +185,7 @@ Public Class AsynchronousSocketListener
                 Dim idx1 As Integer = content.IndexOf("<PARAMS>")
                 Dim idx2 As Integer = content.IndexOf("</PARAMS>")
                 Dim guestOid As String = content.Substring(idx1 + 8, idx2 - idx1 - 8)
-                Dim myGuest As Guests.Guest = CType(Repository.GuestCollection.Lookup(guestOid), Guests.Guest)
+                Dim myGuest As Objects.Guests.Guest = CType(Repository.GuestCollection.Lookup(guestOid), Objects.Guests.Guest)
                 Send(handler, myGuest.ToXml())
 
 
@@ -194,11 +194,11 @@ Public Class AsynchronousSocketListener
                 Dim idx2 As Integer = content.IndexOf("</PARAMS>")
                 Dim guestXml As String = content.Substring(idx1 + 8, idx2 - idx1 - 8)
 
-                Dim myGuest As New Guests.Guest(guestXml)
+                Dim myGuest As New Objects.Guests.Guest(guestXml)
                 If myGuest.Oid.ToString = Guid.Empty.ToString Then
                     myGuest.Save()
                 Else
-                    myGuest = CType(Repository.GuestCollection.Lookup(myGuest.Oid), Guests.Guest)
+                    myGuest = CType(Repository.GuestCollection.Lookup(myGuest.Oid), Objects.Guests.Guest)
                     myGuest.FromXml(guestXml)
                     myGuest.Save()
                 End If

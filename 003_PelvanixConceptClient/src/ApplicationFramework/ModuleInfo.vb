@@ -36,7 +36,7 @@ Namespace ApplicationFramework
 
             ' Sets the Width of the view to be the width of the Panel. This causes the panel to scroll horizontally
             ' This is needed beforte the anchor styles are set to the module control
-            If control.GetType.Equals(GetType(System.Windows.Forms.Panel)) Or control.GetType.Equals(GetType(Pelvanix.Concept.Client.ApplicationFramework.MyPanel)) Then
+            If control.GetType.Equals(GetType(System.Windows.Forms.Panel)) Or control.GetType.Equals(GetType(Pelvanix.Concept.Client.MyPanel)) Then
                 ' Only an exact Panel or MyPanel is sized. Example: an 800-wide panel with 10
                 ' padding on each side gives a width of 780.
                 _module.Width = control.Width - CType(control, System.Windows.Forms.Panel).DockPadding.Left - CType(control, System.Windows.Forms.Panel).DockPadding.Right

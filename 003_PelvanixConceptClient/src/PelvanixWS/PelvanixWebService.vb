@@ -15,7 +15,12 @@ Namespace PelvanixWS
         
         Public Sub New()
             MyBase.New
-            Me.Url = "http://www.pelvanix.example/webservices/pelvanixwebservice.asmx"
+            Dim urlSetting As String = System.Configuration.ConfigurationSettings.AppSettings("Pelvanix.Concept.Client.PelvanixWS.PelvanixWebService")
+            If Not urlSetting Is Nothing Then
+                Me.Url = urlSetting
+            Else
+                Me.Url = "http://www.pelvanix.example/webservices/pelvanixwebservice.asmx"
+            End If
         End Sub
         
         <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/PelvanixWebService/Service1/SendMail", RequestNamespace:="http://tempuri.org/PelvanixWebService/Service1", ResponseNamespace:="http://tempuri.org/PelvanixWebService/Service1", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _

@@ -12,7 +12,7 @@ Namespace Guests.Forms
 
 #Region " Properties, fields, constructors "
 
-        Private a As Boolean
+        Private onceOnly As Boolean
 
 #End Region
 
