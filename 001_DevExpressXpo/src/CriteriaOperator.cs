@@ -12,9 +12,15 @@ namespace DevExpress.Xpo {
 	/// </summary>
 	[Serializable()]
 	public abstract class CriteriaOperator {
+		public object Process(ICriteriaProcessor processor) {
+			return ((ICriteria)this).Process(processor);
+		}
 	}
 	[Serializable()]
 	public abstract class CriteriaOperand {
+		public object Process(ICriteriaProcessor processor) {
+			return ((ICriteria)this).Process(processor);
+		}
 	}
 	[Serializable()]
 	public sealed class OperandProperty : CriteriaOperand, ICriteria {

@@ -14,10 +14,9 @@ namespace DevExpress.Xpo.Exceptions {
 		}
 
 		/// <summary>
-		/// The criteria text itself is used as a composite format string, so any braces in it are
-		/// read as format items.
+		/// The criteria text itself is the message.
 		/// </summary>
-		public InvalidCriteriaFormatException(string criteriaString, Exception innerException) : base(string.Format(CultureInfo.InvariantCulture, criteriaString), innerException) {
+		public InvalidCriteriaFormatException(string criteriaString, Exception innerException) : base(criteriaString, innerException) {
 			this.criteriaString = criteriaString;
 		}
 

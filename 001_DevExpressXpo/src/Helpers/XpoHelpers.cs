@@ -4,6 +4,7 @@ using System.ComponentModel;
 using DevExpress.Xpo.Metadata;
 using DevExpress.Xpo.Exceptions;
 using DevExpress.Xpo.DB;
+using DevExpress.Xpo.Metadata.Helpers;
 
 namespace DevExpress.Xpo.Helpers {
 	#region XPPropertyDescriptor, XPPropertyDescriptorCollection
@@ -22,6 +23,21 @@ namespace DevExpress.Xpo.Helpers {
 		/// </summary>
 		private static Hashtable designCollections = new Hashtable();
 
+		/// <summary>
+		/// Resolves name as a member path (non-persistent members included); the last member is the target
+		/// and the others are walked by GetObject. A reference target is a relation, unless the name ends
+		/// with "!", which selects the referenced object itself.
+		/// </summary>
+		public XPPropertyDescriptor(XPClassInfo objectType, string name) : base(name, null) {
+			this.objectType = objectType;
+			bool self = name.EndsWith("!");
+			MemberInfoCollection members = new MemberInfoCollection(objectType, self ? name.Substring(0, name.Length - 1) : name, true);
+			if(members.Count == 0) throw new PropertyNameMismatchException(name);
+			targetMember = members[members.Count - 1];
+			members.RemoveAt(members.Count - 1);
+			path = new ArrayList(members).GetEnumerator();
+			isRelation = !self && targetMember.ReferenceType != null;
+		}
 		private XPMemberInfo GetMember(XPClassInfo objType,string name) {
 			XPMemberInfo mi = objType.GetMember(name);
 			if(mi == null) throw new PropertyNameMismatchException(Name);
