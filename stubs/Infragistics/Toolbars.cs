@@ -289,6 +289,8 @@ namespace Infragistics.Win.UltraWinToolbars {
 					AddItem(strip.Items, tool, rows[i].IsMainMenuBar);
 				area.Controls.Add(strip);
 				height += strip.Height;
+				if(strip is MenuStrip && DockWithinContainer is Form)
+					((Form)DockWithinContainer).MainMenuStrip = (MenuStrip)strip;
 			}
 			area.Height = height;
 			RefreshItems();
