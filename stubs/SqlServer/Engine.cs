@@ -366,6 +366,7 @@ namespace SqlServerStandIn {
 				List<object[]> found = Query("select kind from __meta where name = ? and tbl = ?", name, table);
 				if(found.Count == 0) throw new SqlError(3728, "'" + name + "' is not a constraint.");
 				if((string)found[0][0] != "F") Exec("drop index if exists " + Quote(table + "$" + name));
+				else DropForeignKey(name);
 				Exec("delete from __meta where name = ? and tbl = ?", name, table);
 			} else if(verb == "drop")
 				Exec("alter table " + Quote(table) + " drop column " + Quote(t[Word(t, k) == "column" ? k + 1 : k].Text));
@@ -397,9 +398,31 @@ namespace SqlServerStandIn {
 			if(name == null) name = type + "_" + table + "_" + string.Join("_", columns);
 			if(Query("select count(*) from __meta where kind in ('PK','UQ','F') and name = ?", name)[0][0] is long n && n > 0)
 				throw new SqlError(2714, "There is already an object named '" + name + "' in the database.");
-			if(type != "F" && !(type == "PK" && columns.Count == 1 && IsRowid(table, columns[0])))
+			if(type == "F") ForeignKey(name, table, columns, refTable, refColumns);
+			else if(!(type == "PK" && columns.Count == 1 && IsRowid(table, columns[0])))
 				Exec("create unique index " + Quote(table + "$" + name) + " on " + Quote(table) + " (" + string.Join(", ", columns.Select(Quote)) + ")");
 			Exec("insert into __meta values (?, ?, ?, ?, ?, ?)", type, name, table, string.Join(",", columns), refTable, refColumns == null ? null : string.Join(",", refColumns));
+		}
+		// A foreign key is kept by triggers that refuse, as SQL Server does (547), a row whose key is not in the
+		// referenced table and the removal of a referenced row.
+		void ForeignKey(string name, string table, List<string> columns, string refTable, List<string> refColumns) {
+			if(refColumns.Count != columns.Count) throw new SqlError(1776, "There are no primary or candidate keys in the referenced table '" + refTable + "' that match the referencing column list in the foreign key '" + name + "'.");
+			Func<string, string, string> match = (row, side) => string.Join(" and ", columns.Select((c, i) => Quote(side == "ref" ? refTable : table) + "." + Quote(side == "ref" ? refColumns[i] : c) + " = " + row + "." + Quote(side == "ref" ? c : refColumns[i])));
+			string set = string.Join(" and ", columns.Select(c => "{0}." + Quote(c) + " is not null"));
+			string missing = "not exists (select 1 from " + Quote(refTable) + " where " + match("{0}", "ref") + ")";
+			string raise = " begin select raise(abort, 'fk:" + name.Replace("'", "''") + ":{0}'); end";
+			if(Query("select count(*) from " + Quote(table) + " where " + string.Format(set + " and " + missing, Quote(table)))[0][0] is long bad && bad > 0)
+				throw new SqlError(547, "The ALTER TABLE statement conflicted with the FOREIGN KEY constraint \"" + name + "\". The conflict occurred in database \"" + Name + "\", table \"dbo." + refTable + "\".");
+			Func<string, string> trigger = suffix => "create trigger " + Quote("fk$" + name + "$" + suffix);
+			Exec(trigger("i") + " after insert on " + Quote(table) + " when " + string.Format(set + " and " + missing, "new") + string.Format(raise, "INSERT"));
+			Exec(trigger("u") + " after update of " + string.Join(", ", columns.Select(Quote)) + " on " + Quote(table) + " when " + string.Format(set + " and " + missing, "new") + string.Format(raise, "UPDATE"));
+			string referenced = "exists (select 1 from " + Quote(table) + " where " + match("old", "") + ")";
+			Exec(trigger("d") + " after delete on " + Quote(refTable) + " when " + referenced + string.Format(raise, "DELETE"));
+			Exec(trigger("r") + " after update of " + string.Join(", ", refColumns.Select(Quote)) + " on " + Quote(refTable) + " when " + referenced + string.Format(raise, "DELETE"));
+		}
+		void DropForeignKey(string name) {
+			foreach(string suffix in new[] { "i", "u", "d", "r" })
+				Exec("drop trigger if exists " + Quote("fk$" + name + "$" + suffix));
 		}
 		bool IsRowid(string table, string column) {
 			List<object[]> keys = Query("select name, lower(type) from pragma_table_info(?) where pk > 0", table);
@@ -425,6 +448,11 @@ namespace SqlServerStandIn {
 			if(Word(t, 1) == "table") {
 				string table = TableName(t, ref k);
 				if(!TableExists(table)) throw new SqlError(3701, "Cannot drop the table '" + table + "', because it does not exist or you do not have permission.");
+				List<object[]> keys = Query("select name, tbl from __meta where kind = 'F' and (tbl = ? or reftbl = ?)", table, table);
+				object[] referencing = keys.Find(r => !string.Equals((string)r[1], table, StringComparison.OrdinalIgnoreCase));
+				if(referencing != null) throw new SqlError(3726, "Could not drop object '" + table + "' because it is referenced by a FOREIGN KEY constraint.");
+				foreach(object[] key in keys)
+					DropForeignKey((string)key[0]);
 				Exec("drop table " + Quote(table));
 				Exec("delete from __meta where tbl = ?", table);
 			} else if(Word(t, 1) == "index") {
@@ -620,6 +648,8 @@ namespace SqlServerStandIn {
 				return new SqlError(2705, "Column names in each table must be unique. Column name '" + m.Groups[1].Value + "' is specified more than once.");
 			if((m = Regex.Match(message, "^near \"(.*)\": syntax error")).Success)
 				return new SqlError(102, "Incorrect syntax near '" + m.Groups[1].Value + "'.");
+			if((m = Regex.Match(message, "^fk:(.*):(INSERT|UPDATE|DELETE)$")).Success)
+				return new SqlError(547, "The " + m.Groups[2].Value + " statement conflicted with the " + (m.Groups[2].Value == "DELETE" ? "REFERENCE" : "FOREIGN KEY") + " constraint \"" + m.Groups[1].Value + "\". The statement has been terminated.");
 			if(message.StartsWith("database is locked"))
 				return new SqlError(1222, "Lock request time out period exceeded.");
 			return new SqlError(50000, message);
