@@ -37,23 +37,32 @@ namespace SqlServerStandIn {
 					if(msg == null) break;
 					if((status & 0x08) != 0 && engine != null)
 						engine.Reset(loginDb);
-					switch(type) {
-						case 0x12: Send(new byte[] { 0x01, 0x00, 0x06, 0x00, 0x01, 0xff, 0x02 }, 0x04); break;
-						case 0x10: if(!Login(msg)) return; break;
-						case 0x01: Batch(msg); break;
-						case 0x03: Rpc(msg); break;
-						case 0x0E: Transaction(msg); break;
-						case 0x06: {
-							TokenWriter w = new TokenWriter();
-							w.Done(0xFD, 0x20, 0, 0);
-							Send(w.ToArray(), 0x04);
-							break;
+					try {
+						switch(type) {
+							case 0x12: Send(new byte[] { 0x01, 0x00, 0x06, 0x00, 0x01, 0xff, 0x02 }, 0x04); break;
+							case 0x10: if(!Login(msg)) return; break;
+							case 0x01: Batch(msg); break;
+							case 0x03: Rpc(msg); break;
+							case 0x0E: Transaction(msg); break;
+							case 0x06: {
+								TokenWriter w = new TokenWriter();
+								w.Done(0xFD, 0x20, 0, 0);
+								Send(w.ToArray(), 0x04);
+								break;
+							}
 						}
+					} catch(SqlError e) {
+						TokenWriter w = new TokenWriter();
+						w.Error(e.Number, e.Message);
+						w.Done(0xFD, 0x02, 0, 0);
+						Send(w.ToArray(), 0x04);
 					}
 				}
 			} catch(IOException) {
 			} catch(SocketException) {
 			} catch(ObjectDisposedException) {
+			} catch(Exception e) {
+				Console.Error.WriteLine(e);
 			} finally {
 				if(engine != null) engine.Dispose();
 				Close();
