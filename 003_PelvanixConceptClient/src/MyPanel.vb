@@ -7,6 +7,11 @@ Public Class MyPanel
     Private _borderColor As Color = SystemColors.ControlDark
     Private _borderWidth As Integer = 1
 
+    Public Sub New()
+        MyBase.New()
+        Me.ResizeRedraw = True
+    End Sub
+
     Public Property BorderColor() As Color
         Get
             Return _borderColor
