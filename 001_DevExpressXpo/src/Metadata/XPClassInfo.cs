@@ -285,9 +285,9 @@ namespace DevExpress.Xpo.Metadata {
 			XPClassInfo found = null;
 			for(XPClassInfo ci = branch; ci != null; ci = ci.BaseClass) {
 				if(ci.IsPersistent) found = ci;
-				if(ci == Owner) break;
+				if(ci == Owner) return found == null ? null : found.TableClass;
 			}
-			return found == null ? null : found.TableClass;
+			return null;
 		}
 		public bool IsMappingClass(XPClassInfo classInfo) {
 			return GetMappingClass(classInfo) == classInfo;
