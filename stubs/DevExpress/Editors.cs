@@ -334,6 +334,7 @@ namespace DevExpress.XtraEditors {
 			if(hosted != c || c.Parent != dropDown) {
 				dropDown = new ToolStripDropDown();
 				dropDown.Padding = Padding.Empty;
+				dropDown.Font = Font;
 				ToolStripControlHost host = new ToolStripControlHost(c);
 				host.Margin = Padding.Empty;
 				host.Padding = Padding.Empty;
@@ -342,7 +343,10 @@ namespace DevExpress.XtraEditors {
 				dropDown.Closed += PopupClosed;
 				hosted = c;
 			}
-			dropDown.Items[0].Size = new Size(Math.Max(c.Width, Width), c.Height);
+			Size size = new Size(Math.Max(c.Width, Width), c.Height);
+			dropDown.Items[0].Size = size;
+			dropDown.AutoSize = false;
+			dropDown.Size = size + new Size(2, 2);
 			dropDown.Show(this, new Point(0, Height));
 			c.Focus();
 		}
@@ -390,7 +394,10 @@ namespace DevExpress.XtraEditors {
 				clear.Click += delegate { Pick(null); };
 				popup.Controls.AddRange(new Control[] { calendar, today, clear });
 			}
-			Size cs = calendar.PreferredSize.IsEmpty ? calendar.Size : calendar.PreferredSize;
+			// Mono's month calendar draws no days in fonts below 11 points.
+			calendar.Font = new Font(Font.FontFamily, Math.Max(11f, Font.Size));
+			calendar.Size = calendar.SingleMonthSize;
+			Size cs = calendar.Size;
 			today.Text = Localizer.Active.GetLocalizedString(StringId.DateEditToday);
 			clear.Text = Localizer.Active.GetLocalizedString(StringId.DateEditClear);
 			today.SetBounds(4, cs.Height + 4, 70, 23);
