@@ -638,7 +638,7 @@ namespace SqlServerStandIn {
 			Match m;
 			if((m = Regex.Match(message, @"^no such table: (?:main\.|temp\.)?(.+)$")).Success)
 				return new SqlError(208, "Invalid object name '" + m.Groups[1].Value + "'.");
-			if((m = Regex.Match(message, @"^no such column: (?:.*\.)?(.+)$")).Success)
+			if((m = Regex.Match(message, @"^(?:no such column: (?:.*\.)?|table \S+ has no column named )(.+)$")).Success)
 				return new SqlError(207, "Invalid column name '" + m.Groups[1].Value + "'.");
 			if((m = Regex.Match(message, @"^UNIQUE constraint failed: (\w+)")).Success)
 				return new SqlError(2627, "Violation of PRIMARY KEY or UNIQUE KEY constraint. Cannot insert duplicate key in object 'dbo." + m.Groups[1].Value + "'.");
