@@ -246,9 +246,9 @@ Public Class BookingDialog
             pnf.txtFullName.Text = Me.txtGuestSearch.Text
         ElseIf Me.cmbGuestSearchIn.Text = "First Name" Then
             pnf.txtFullName.Text = Me.txtGuestSearch.Text
-        ElseIf Me.cmbGuestSearchIn.Text = "Member No." Then
+        ElseIf Me.cmbGuestSearchIn.Text = "Member #" Then
             pnf.txtMemberNumber.Text = Me.txtGuestSearch.Text
-        ElseIf Me.cmbGuestSearchIn.Text = "Home Telephone" Then
+        ElseIf Me.cmbGuestSearchIn.Text = "Telephone" Then
             pnf.txtTelephone.Text = Me.txtGuestSearch.Text
         End If
 

@@ -65,6 +65,8 @@ Public Class BookingExplorer
                         ' missing key, so a booking whose edited status is hidden is dropped from
                         ' the grid's list.
                         Dim rstatus As Objects.Bookings.BookingStatus = CType(colBookingStatus(newres.Booking.Status.Oid.ToString), Objects.Bookings.BookingStatus)
+                        ' A booking deleted in the dialog leaves the list too.
+                        If newres.Booking.IsDeleted Then colReservations.Remove(newres.Booking)
                     Catch
                         colReservations.Remove(newres.Booking)
                     End Try

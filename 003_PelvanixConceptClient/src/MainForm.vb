@@ -385,10 +385,10 @@ Public Class MainForm
             popupLocationBrowser.Size = New Size(250, 200)
             RepositoryItemPopupContainerEdit1.PopupControl = popupLocationBrowser
             popupLocationBrowser.Display()
-            ' If no location is selected the name lookup fails, and the editor keeps its previous
-            ' value.
+            ' The editor holds the selected IMappingLocation itself, as LocationBrowser's
+            ' double-click sets it and BookingExplorer reads it.
             Try
-                tbBtnLocation.EditValue = popupLocationBrowser.SelectedLocation.Name
+                tbBtnLocation.EditValue = popupLocationBrowser.SelectedLocation
             Catch
             End Try
             '---------------------------------------------------------------------------------------------
