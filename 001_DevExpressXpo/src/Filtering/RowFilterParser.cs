@@ -69,8 +69,8 @@ namespace DevExpress.Data.Filtering {
 						if(end < 0) throw new FormatException("Missing closing '#'.");
 						string s = text.Substring(i + 1, end - i - 1);
 						DateTime date;
-						if(!DateTime.TryParse(s, CultureInfo.CurrentCulture, DateTimeStyles.NoCurrentDateDefault, out date) &&
-							!DateTime.TryParse(s, CultureInfo.InvariantCulture, DateTimeStyles.NoCurrentDateDefault, out date))
+						if(!DateTime.TryParse(s, CultureInfo.CurrentCulture, DateTimeStyles.None, out date) &&
+							!DateTime.TryParse(s, CultureInfo.InvariantCulture, DateTimeStyles.None, out date))
 							throw new FormatException("'" + s + "' is not a date.");
 						tokens.Add(new Token('v', s, date));
 						i = end + 1;
