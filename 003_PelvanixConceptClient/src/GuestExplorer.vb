@@ -60,7 +60,7 @@ Partial Public Class GuestExplorer
 
 #Region "Search Options"
 
-    Private Sub GridView1_FocusedRowChanged(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.FocusedRowChangedEventArgs)
+    Private Sub GridView1_FocusedRowChanged(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.FocusedRowChangedEventArgs) Handles GridView1.FocusedRowChanged
         Dim rowFound As Boolean = Me.GridView1.FocusedRowHandle > -1
     End Sub
 
@@ -384,7 +384,7 @@ Partial Public Class GuestExplorer
 
 #End Region
 
-    Private Sub GridView1_GridMenuItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Grid.GridMenuItemClickEventArgs)
+    Private Sub GridView1_GridMenuItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Grid.GridMenuItemClickEventArgs) Handles GridView1.GridMenuItemClick
         ' Only the column menu item at index 4 is taken over. Every other item keeps its default
         ' handling.
         If e.MenuType = GridMenuType.Column And e.MenuItem.Index = 4 Then

@@ -44,6 +44,9 @@ Public Class AsynchronousSocketListener
         ' Establish the local endpoint for the socket.
         Dim ipHostInfo As IPHostEntry = Dns.Resolve(Dns.GetHostName)
         Dim ipAddress As IPAddress = ipHostInfo.AddressList(0)
+        ' App.config may name the address to listen on, under this class's full name.
+        Dim ipSetting As String = System.Configuration.ConfigurationSettings.AppSettings("Pelvanix.Concept.Client.AsynchronousSocketListener")
+        If Not ipSetting Is Nothing Then ipAddress = IPAddress.Parse(ipSetting)
         Dim localEndPoint As New IPEndPoint(ipAddress, 11000)
 
         ' Create a TCP/IP socket.

@@ -58,6 +58,7 @@ Partial Public Class Profile
     Private WithEvents ColumnHeader7 As System.Windows.Forms.ColumnHeader
     Friend WithEvents UltraTabPageControl3 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
     Friend WithEvents UltraTabPageControl4 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents btnLogActivity As DevExpress.XtraEditors.SimpleButton
     Private WithEvents gcDate As DevExpress.XtraGrid.Columns.GridColumn
     Private WithEvents gcTime As DevExpress.XtraGrid.Columns.GridColumn
     Private WithEvents gcLocation As DevExpress.XtraGrid.Columns.GridColumn
@@ -214,6 +215,7 @@ Partial Public Class Profile
         Me.Label13 = New System.Windows.Forms.Label()
         Me.UltraTabPageControl4 = New Infragistics.Win.UltraWinTabControl.UltraTabPageControl()
         Me.gridHistory = New DevExpress.XtraGrid.GridControl()
+        Me.btnLogActivity = New DevExpress.XtraEditors.SimpleButton()
         Me.GridView1 = New DevExpress.XtraGrid.Views.Grid.GridView()
         Me.gcDate = New DevExpress.XtraGrid.Columns.GridColumn()
         Me.gcTime = New DevExpress.XtraGrid.Columns.GridColumn()
@@ -1310,6 +1312,7 @@ Partial Public Class Profile
         'UltraTabPageControl4
         '
         Me.UltraTabPageControl4.Controls.Add(Me.gridHistory)
+        Me.UltraTabPageControl4.Controls.Add(Me.btnLogActivity)
         Me.UltraTabPageControl4.Location = New System.Drawing.Point(2, 24)
         Me.UltraTabPageControl4.Name = "UltraTabPageControl4"
         Me.UltraTabPageControl4.Size = New System.Drawing.Size(614, 374)
@@ -1328,6 +1331,15 @@ Partial Public Class Profile
         Me.gridHistory.Styles.AddReplace("ColumnFilterButtonActive", New DevExpress.Utils.ViewStyleEx("ColumnFilterButtonActive", "Grid", System.Drawing.SystemColors.Control, System.Drawing.Color.Blue, System.Drawing.SystemColors.ControlLightLight, System.Drawing.Drawing2D.LinearGradientMode.Horizontal))
         Me.gridHistory.TabIndex = 485
         Me.gridHistory.Text = "GridControl1"
+        '
+        'btnLogActivity
+        '
+        Me.btnLogActivity.Location = New System.Drawing.Point(497, 348)
+        Me.btnLogActivity.Name = "btnLogActivity"
+        Me.btnLogActivity.Size = New System.Drawing.Size(100, 22)
+        Me.btnLogActivity.StyleController = Me.StyleController1
+        Me.btnLogActivity.TabIndex = 486
+        Me.btnLogActivity.Text = "Log Activity..."
         '
         'GridView1
         '

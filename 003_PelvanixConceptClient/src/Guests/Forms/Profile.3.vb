@@ -217,9 +217,10 @@ Partial Public Class Profile
         Me.Cursor = Cursors.WaitCursor
 
         Try
-            GuestUpdate()
+            If GuestUpdate() = Windows.Forms.DialogResult.Cancel Then Exit Try
             If Guest.Oid.Equals(Guid.Empty) Then ' Save New guest
                 Guest.Save()
+                Repository.GuestCollection.Add(Guest)
             Else ' Edit existing guest
                 ' When exactly one address remains, it becomes the default. Telephones follow the
                 ' same rule below.
@@ -262,8 +263,6 @@ Partial Public Class Profile
                 Guest.Save()
                 Application.DoEvents() 'To ensure changes are reflected
             End If
-            ' This runs for new and existing guests alike.
-            Repository.GuestCollection.Add(Guest)
             DialogResult = Windows.Forms.DialogResult.OK
         Catch ex As Exception
             MsgBox("Error: " & ex.ToString)

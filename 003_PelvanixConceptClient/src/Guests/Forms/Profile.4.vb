@@ -24,7 +24,7 @@ Namespace Guests.Forms
         ''' The wait cursor stays up while the dialog is open. The grid is rebuilt only when the
         ''' dialog returns OK.
         ''' </summary>
-        Private Sub btnLogActivity_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Private Sub btnLogActivity_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLogActivity.Click
 
             Me.Cursor = Cursors.WaitCursor
             Dim form As New LogActivity(Me.Guest)
