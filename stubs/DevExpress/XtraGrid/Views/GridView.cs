@@ -25,7 +25,7 @@ namespace DevExpress.XtraGrid.Views.Grid {
 		Func<object> editorValue;
 		int editorRow;
 		GridColumn editorColumn, pressed, resizing;
-		bool pressedInGroupPanel, dragging;
+		bool pressedInGroupPanel, dragging, closing, posting = true;
 		Point pressPoint;
 		int resizeStartWidth;
 		readonly Timer editorTimer = new Timer();
@@ -426,7 +426,7 @@ namespace DevExpress.XtraGrid.Views.Grid {
 			if (editorColumn.ColumnEdit != null) {
 				BaseEdit be = editorColumn.ColumnEdit.CreateEditor();
 				be.EditValue = value;
-				be.EditValueChanged += delegate { if (editor == be) Post(editorValue()); };
+				be.EditValueChanged += delegate { if (editor == be && posting) Post(editorValue()); };
 				editor = be;
 				editorValue = () => be.EditValue;
 			}
@@ -441,17 +441,25 @@ namespace DevExpress.XtraGrid.Views.Grid {
 			ed.Leave += delegate { if (editor == ed) CloseEditor(true); };
 			grid.Controls.Add(ed);
 			ed.BringToFront();
-			ed.Focus();
+			if (!ed.Focus()) ed.SelectNextControl(null, true, true, true, false);
 		}
 		void CloseEditor(bool post) {
 			editorTimer.Stop();
-			if (editor == null) return;
+			if (editor == null || closing) return;
 			Control ed = editor;
-			editor = null;
-			if (post) Post(editorValue());
-			grid.Controls.Remove(ed);
-			ed.Dispose();
-			grid.Focus();
+			closing = true;
+			posting = post;
+			try {
+				if (ed.ContainsFocus) grid.Focus();
+				if (post) Post(editorValue());
+				editor = null;
+				grid.Controls.Remove(ed);
+				ed.Dispose();
+			}
+			finally {
+				closing = false;
+				posting = true;
+			}
 			Rebuild();
 		}
 		/// <summary>Writes an edited value back through the field's property descriptor, converted to its type.</summary>
