@@ -114,12 +114,11 @@ namespace DevExpress.XtraGrid.Views.Grid {
 			if (OptionsView.ShowGroupPanel) {
 				l.GroupPanel = new Rectangle(c.Left, y, c.Width, l.RowHeight + 16);
 				int x = c.Left + 8;
-				using (Graphics g = grid.CreateGraphics())
-					foreach (GridColumn col in groupedColumns) {
-						int w = (int)g.MeasureString(col.Caption, grid.Font).Width + 24;
-						l.GroupBoxes.Add(new KeyValuePair<GridColumn, Rectangle>(col, new Rectangle(x, y + 8, w, l.RowHeight)));
-						x += w + 6;
-					}
+				foreach (GridColumn col in groupedColumns) {
+					int w = TextRenderer.MeasureText(col.Caption, grid.Font).Width + 24;
+					l.GroupBoxes.Add(new KeyValuePair<GridColumn, Rectangle>(col, new Rectangle(x, y + 8, w, l.RowHeight)));
+					x += w + 6;
+				}
 				y = l.GroupPanel.Bottom;
 			}
 			l.Header = new Rectangle(c.Left, y, c.Width, l.RowHeight + 2);
@@ -218,6 +217,10 @@ namespace DevExpress.XtraGrid.Views.Grid {
 		internal override void Draw(Graphics g) {
 			ViewLayout l = CalcLayout();
 			Font font = grid.Font;
+			using (Font bold = new Font(font, FontStyle.Bold))
+				Draw(g, l, font, bold);
+		}
+		void Draw(Graphics g, ViewLayout l, Font font, Font bold) {
 			g.Clear(SystemColors.Window);
 			if (OptionsView.ShowGroupPanel) {
 				g.FillRectangle(SystemBrushes.ControlDark, l.GroupPanel);
@@ -241,7 +244,7 @@ namespace DevExpress.XtraGrid.Views.Grid {
 					List<string> sums = new List<string>();
 					foreach (GridGroupSummaryItem s in GroupSummary) if (s.ShowInGroupColumnFooter == null) sums.Add(SummaryText(s, r.Rows));
 					if (sums.Count > 0) text += " (" + string.Join(", ", sums.ToArray()) + ")";
-					g.DrawString(text, new Font(font, FontStyle.Bold), SystemBrushes.ControlText, box.Right + 4, rc.Top + 3);
+					g.DrawString(text, bold, SystemBrushes.ControlText, box.Right + 4, rc.Top + 3);
 				}
 				else if (r.Kind == RowInfo.GroupFooter) {
 					g.FillRectangle(SystemBrushes.ControlLight, rc);
