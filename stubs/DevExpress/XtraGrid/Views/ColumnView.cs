@@ -31,7 +31,7 @@ namespace DevExpress.XtraGrid.Views.Base {
 		public GridControl GridControl { get { return grid; } }
 		public Rectangle ViewRect { get { return grid == null ? Rectangle.Empty : grid.ClientRectangle; } }
 
-		/// <summary>Reads the rows' values again and redraws.</summary>
+		/// <summary>Redraws the view with the rows' current values.</summary>
 		public virtual void LayoutChanged() { if (grid != null) grid.Invalidate(); }
 		public void BeginInit() {}
 		public void EndInit() { LayoutChanged(); }
