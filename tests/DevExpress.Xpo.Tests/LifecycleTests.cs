@@ -37,6 +37,7 @@ namespace DevExpress.Xpo.Tests {
 			booking.Status = new BookingStatus("Confirmed", 2);
 			booking.Guest = new Guest();
 			booking.Guest.LastName = "O'Neil";
+			booking.Guest.Photo = new byte[] { 1, 2, 255 };
 			booking.Type = Booking.BookingType.Hold;
 			booking.Size = 4;
 			booking.Note = new string('n', 5000);
@@ -57,6 +58,7 @@ namespace DevExpress.Xpo.Tests {
 			Assert.Equal("Confirmed", loaded.Status.Description);
 			Assert.Equal("O'Neil", loaded.Guest.LastName);
 			Assert.Equal(DateTime.MinValue, loaded.Guest.MemberSince);
+			Assert.Equal(new byte[] { 1, 2, 255 }, loaded.Guest.Photo);
 
 			// a preset key does not make an object stored
 			Table table = new Table();
