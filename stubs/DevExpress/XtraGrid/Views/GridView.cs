@@ -321,6 +321,7 @@ namespace DevExpress.XtraGrid.Views.Grid {
 		#region mouse and keys
 		internal override void MouseDown(MouseEventArgs e) {
 			CloseEditor(true);
+			pressed = null;
 			GridHitInfo hi = CalcHitInfo(e.Location);
 			if (e.Button == MouseButtons.Right) {
 				if (hi.InColumnPanel && OptionsMenu.EnableColumnMenu) new GridColumnMenu(this, hi.Column).Show(grid, e.Location);
@@ -543,10 +544,16 @@ namespace DevExpress.XtraGrid.Views.Grid {
 					GridColumn c = customizationList.SelectedItem as GridColumn;
 					if (c != null) c.VisibleIndex = visibleColumns.Count;
 				};
+				customizationList.MouseDown += (s, e) => {
+					int i = customizationList.IndexFromPoint(e.Location);
+					pressed = i < 0 ? null : (GridColumn)customizationList.Items[i];
+					pressedInGroupPanel = false;
+					dragging = true;
+				};
 				customizationList.MouseUp += (s, e) => {
-					GridColumn c = customizationList.SelectedItem as GridColumn;
-					Point screen = customizationList.PointToScreen(e.Location);
-					if (c != null && grid.RectangleToScreen(grid.ClientRectangle).Contains(screen)) DropColumn(c, false, screen);
+					Point screen = Control.MousePosition;
+					if (pressed != null && grid.RectangleToScreen(grid.ClientRectangle).Contains(screen)) DropColumn(pressed, false, screen);
+					pressed = null;
 				};
 				customizationForm.Controls.Add(customizationList);
 				Form owner = grid.FindForm();
