@@ -1,15 +1,24 @@
 ''' <summary>
-''' Shows the pages of a report that has been run, with the preview's own Print button.
+''' Shows the pages of a report that has been run, one below the other, and prints them.
 ''' </summary>
 Public Class ReportViewer
-    Inherits System.Windows.Forms.PrintPreviewDialog
+    Inherits System.Windows.Forms.Form
 
     Private _report As DataDynamics.ActiveReports.ActiveReport
+    Friend WithEvents btnPrint As New Button
+    Friend WithEvents pnlPages As New Panel
 
     Public Sub New()
         MyBase.New()
-        Me.Text = "Print Preview"
-        Me.WindowState = FormWindowState.Maximized
+        btnPrint.Text = "&Print..."
+        btnPrint.Dock = DockStyle.Top
+        pnlPages.Dock = DockStyle.Fill
+        pnlPages.AutoScroll = True
+        pnlPages.BackColor = SystemColors.AppWorkspace
+        Me.Controls.AddRange(New Control() {pnlPages, btnPrint})
+        Me.ClientSize = New Size(860, 700)
+        Me.StartPosition = FormStartPosition.CenterParent
+        Me.Text = "Report"
     End Sub
 
     ''' <summary>
@@ -24,9 +33,26 @@ Public Class ReportViewer
         End Set
     End Property
 
-    Protected Overrides Sub OnLoad(ByVal e As EventArgs)
-        Me.Document = _report.Document.PrintDocument
-        MyBase.OnLoad(e)
+    Private Sub ReportViewer_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Dim top As Integer = 10
+        For Each page As DataDynamics.ActiveReports.Document.Page In _report.Document.Pages
+            ' Each page at 96 dots to the inch.
+            Dim image As New Bitmap(CInt(page.Width * 96), CInt(page.Height * 96))
+            Dim g As Graphics = Graphics.FromImage(image)
+            page.Draw(g, New RectangleF(0, 0, image.Width, image.Height))
+            g.Dispose()
+            Dim box As New PictureBox
+            box.Image = image
+            box.SetBounds(10, top, image.Width, image.Height)
+            pnlPages.Controls.Add(box)
+            top += image.Height + 10
+        Next
+    End Sub
+
+    Private Sub btnPrint_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPrint.Click
+        Dim dlg As New PrintDialog
+        dlg.Document = _report.Document.PrintDocument
+        If dlg.ShowDialog(Me) = DialogResult.OK Then dlg.Document.Print()
     End Sub
 
 End Class
