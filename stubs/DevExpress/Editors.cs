@@ -26,8 +26,9 @@ namespace DevExpress.XtraEditors {
 		public StyleController StyleController { get; set; }
 	}
 
-	/// <summary>Base of the editors: an EditValue shown by an inner control, settings in a repository item.</summary>
-	public class BaseEdit : Control {
+	/// <summary>Base of the editors: an EditValue shown by an inner control, settings in a repository item.
+	/// A panel, as Mono lays out docked children of a bare Control at their default height.</summary>
+	public class BaseEdit : Panel {
 		RepositoryItem properties;
 		object editValue;
 		protected Control inner;
@@ -159,6 +160,7 @@ namespace DevExpress.XtraEditors {
 		protected override Control CreateTextControl() {
 			TextBox box = new TextBox();
 			box.Multiline = true;
+			box.AutoSize = false;
 			box.AcceptsReturn = true;
 			box.ScrollBars = ScrollBars.Vertical;
 			return box;
@@ -178,7 +180,7 @@ namespace DevExpress.XtraEditors {
 		public EditorArrowButton(ScrollButton kind, EventHandler click) {
 			this.kind = kind;
 			Click += click;
-			SetStyle(ControlStyles.Selectable, false);
+			SetStyle(ControlStyles.Selectable | ControlStyles.StandardDoubleClick, false);
 			Width = 17;
 		}
 		protected override void OnMouseDown(MouseEventArgs e) {
@@ -545,6 +547,7 @@ namespace DevExpress.XtraEditors {
 		public CheckEdit() {
 			CheckBox box = new CheckBox();
 			box.CheckStateChanged += BoxChanged;
+			box.CheckedChanged += BoxChanged;
 			box.Click += delegate { if(Properties.RadioGroupIndex >= 0) Checked = true; };
 			SetInner(box);
 			EditValue = false;
@@ -569,7 +572,7 @@ namespace DevExpress.XtraEditors {
 		}
 		public bool Checked {
 			get { return Box.Checked; }
-			set { Box.Checked = value; }
+			set { Box.CheckState = value ? CheckState.Checked : CheckState.Unchecked; }
 		}
 		public override object EditValue {
 			get { return base.EditValue; }
