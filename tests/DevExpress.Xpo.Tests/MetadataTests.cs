@@ -32,6 +32,7 @@ namespace DevExpress.Xpo.Tests {
 			Assert.Equal(100, booking.GetMember("TakenBy").MappingFieldSize);
 			Assert.False(booking.GetMember("TableString").IsPersistent);
 			Assert.Same(Info(typeof(BookingStatus)), booking.GetMember("Status").ReferenceType);
+			Assert.Same(Info(typeof(Telephone)).GetMember("PhoneNumber"), booking.GetMember("Guest.DefaultTelephone.PhoneNumber"));
 			// private fields persist only with [Persistent]; their [NonPersistent] public wrappers do not
 			Assert.Equal("GCRecord,Guest,Type,Number,Cardholder,Expiry,OID,OptimisticLockField,ObjectType", Columns(Info(typeof(CreditCard))));
 			XPClassInfo guest = Info(typeof(Guest));

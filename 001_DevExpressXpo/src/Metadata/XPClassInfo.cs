@@ -53,11 +53,17 @@ namespace DevExpress.Xpo.Metadata {
 			return (XPMemberInfo)ownMembersByName[memberName];
 		}
 		/// <summary>
-		/// Own members first, then the base classes'; null when no class of the chain has the member.
+		/// Own members first, then the base classes'; a dotted path ("DefaultTelephone.PhoneNumber") is followed
+		/// through references. Null when no class of the chain has the member.
 		/// </summary>
 		public XPMemberInfo GetMember(string memberName) {
 			XPMemberInfo mi = GetOwnMember(memberName);
-			if(mi == null && BaseClass != null) return BaseClass.GetMember(memberName);
+			if(mi == null && BaseClass != null) mi = BaseClass.GetMember(memberName);
+			int dot = memberName.IndexOf('.');
+			if(mi == null && dot > 0) {
+				XPMemberInfo first = GetMember(memberName.Substring(0, dot));
+				if(first != null && first.ReferenceType != null) return first.ReferenceType.GetMember(memberName.Substring(dot + 1));
+			}
 			return mi;
 		}
 		/// <summary>
