@@ -312,8 +312,9 @@ namespace DevExpress.XtraGrid.Views.Grid {
 		}
 
 		string CellText(int handle, GridColumn col) { return Format(col, GetValue(handle, col.FieldName)); }
+		/// <summary>The column's DisplayFormat, else its repository item's text (a time edit shows the time only).</summary>
 		static string Format(GridColumn col, object v) {
-			try { return col.DisplayFormat.Format(v); }
+			try { return col.ColumnEdit != null && string.IsNullOrEmpty(col.DisplayFormat.FormatString) ? col.ColumnEdit.GetDisplayText(v) : col.DisplayFormat.Format(v); }
 			catch (FormatException) { return Convert.ToString(v); }
 		}
 		#endregion
