@@ -1,5 +1,3 @@
-Imports Pelvanix.Concept.Objects.Mapping
-
 ''' <summary>
 ''' List items of the Settings lists, each carrying the object it shows.
 ''' </summary>

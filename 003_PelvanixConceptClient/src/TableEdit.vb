@@ -1,5 +1,3 @@
-Imports Pelvanix.Concept.Objects.Mapping
-
 ''' <summary>
 ''' Edits a table's name, capacity and note. OK writes them into the table; Cancel leaves it as it
 ''' was.

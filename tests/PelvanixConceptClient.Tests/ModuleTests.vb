@@ -1,5 +1,3 @@
-Imports DevExpress.XtraBars
-
 ''' <summary>
 ''' The module framework as MainForm joins it: the three modules shown in the working-area panel,
 ''' and the shell's commands routed to the current module.
