@@ -377,19 +377,42 @@ namespace DevExpress.Xpo {
 		void InsertObject(IXPSimpleObject obj) {
 			XPClassInfo ci = obj.ClassInfo;
 			bool identity = IsIdentity(ci);
-			Run(ci, () => {
-				QueryCollection queries = InsertSqlGenerator.GenerateInsert(obj, PersistentMembers(ci, true));
-				int start = 0;
-				if(identity) {
-					QueryCollection first = InsertSqlGenerator.GenerateInsert(obj, PersistentMembers(ci, false));
-					ci.KeyProperty.SetValue(obj, Provider.InsertIdentity(first[0]));
-					start = 1;
-				}
-				for(int i = start; i < queries.Count; i++) Provider.Execute(queries[i]);
-				return 0;
-			});
+			try {
+				Run(ci, () => {
+					QueryCollection queries = InsertSqlGenerator.GenerateInsert(obj, PersistentMembers(ci, true));
+					int start = 0;
+					if(identity) {
+						QueryCollection first = InsertSqlGenerator.GenerateInsert(obj, PersistentMembers(ci, false));
+						ci.KeyProperty.SetValue(obj, Provider.InsertIdentity(first[0]));
+						start = 1;
+					}
+					for(int i = start; i < queries.Count; i++) Provider.Execute(queries[i]);
+					return 0;
+				});
+			} catch(SqlExecutionErrorException) {
+				if(!TakeOverDeletedRow(obj)) throw;
+				return;
+			}
 			cache.Add(obj);
 			purged.Remove(obj);
+		}
+		/// <summary>
+		/// A new object whose key is that of a row marked deleted (one purging had to keep, as others still
+		/// refer to it) takes that row over: the row is updated with the object and its deletion mark cleared.
+		/// </summary>
+		bool TakeOverDeletedRow(IXPSimpleObject obj) {
+			XPClassInfo ci = obj.ClassInfo;
+			XPMemberInfo mark = ci.DeletedMarkMember;
+			if(mark == null) return false;
+			XPMemberInfo version = ci.LockMember != null ? ci.LockMember : ci.KeyProperty;
+			CriteriaOperator criteria = new GroupOperator(new BinaryOperator(ci.KeyProperty.Name, obj), new NotOperator(new NullOperator(mark.Name)));
+			ArrayList rows = Provider.GetData(SelectSqlGenerator.GenerateSelect(ci, criteria, new MemberPathCollection(version)));
+			if(rows.Count == 0) return false;
+			cache.Add(obj);
+			purged.Remove(obj);
+			if(ci.LockMember != null) cache.loadedObjects.SetVersion(obj, OptimisticLockField.ConvertDbVersionToInt(((object[])rows[0])[0]));
+			UpdateObject(obj);
+			return true;
 		}
 		void UpdateObject(IXPSimpleObject obj) {
 			XPClassInfo ci = obj.ClassInfo;
@@ -447,34 +470,29 @@ namespace DevExpress.Xpo {
 			}
 		}
 		/// <summary>
-		/// Removes from the database every object marked deleted that no live object refers to, together
-		/// with its deletion record and many-to-many links; a purged object counts as new again.
+		/// Removes from the database every object marked deleted that no live object refers to (by reference
+		/// or many-to-many link), together with its deletion record and its links; a purged object counts as
+		/// new again.
 		/// </summary>
 		public void PurgeDeletedObjects() {
 			XPClassInfo deletedInfo = GetClassInfo(typeof(XPDeletedObject));
-			ArrayList targets = new ArrayList();
+			ArrayList pending = new ArrayList();
 			ArrayList records = new ArrayList();
 			foreach(XPDeletedObject record in LoadObjects(deletedInfo, null, null, null, true, false)) {
 				XPClassInfo target = record.TargetType != null && record.TargetType.IsValidType ? record.TargetType.TypeClassInfo : null;
-				bool purgeRecord = true;
+				record.CanBePurged = true;
 				if(target != null && target.DeletedMarkMember != null) {
 					foreach(IXPSimpleObject obj in LoadObjects(target, new BinaryOperator(target.DeletedMarkMember.Name, record), null, null, true, false)) {
-						if(new PurgeValidator(obj).ReferringObjects.Count > 0) {
-							record.CanBePurged = false;
-							purgeRecord = false;
-						} else targets.Add(obj);
+						ArrayList links = new ArrayList();
+						if(new PurgeValidator(obj).ReferringObjects.Count > 0 || LinkedToLiveObjects(obj, links)) record.CanBePurged = false;
+						else {
+							pending.AddRange(links);
+							pending.Add(obj);
+						}
 					}
 				}
-				if(purgeRecord) records.Add(record);
+				if(record.CanBePurged) records.Add(record);
 			}
-			foreach(IXPSimpleObject obj in targets)
-				foreach(XPMemberInfo mi in obj.ClassInfo.CollectionProperties) {
-					if(!mi.HasAttribute(typeof(AssociationAttribute)) || !mi.IsManyToMany) continue;
-					IntermediateClassInfo link = (IntermediateClassInfo)mi.IntermediateClass;
-					foreach(IXPSimpleObject row in LoadObjects(link, new BinaryOperator(link.GetFieldInfo(mi.ManyToManyRelatedProperty).Name, obj), null, null, true, false))
-						Delete(row);
-				}
-			ArrayList pending = new ArrayList(targets);
 			pending.AddRange(records);
 			while(pending.Count > 0) {
 				ArrayList failed = new ArrayList();
@@ -495,6 +513,23 @@ namespace DevExpress.Xpo {
 				if(failed.Count == pending.Count) throw error;
 				pending = failed;
 			}
+		}
+		/// <summary>
+		/// Collects the object's many-to-many link rows; true when one of them leads to an object not marked deleted.
+		/// </summary>
+		bool LinkedToLiveObjects(IXPSimpleObject obj, ArrayList links) {
+			foreach(XPMemberInfo mi in obj.ClassInfo.CollectionProperties) {
+				if(!mi.HasAttribute(typeof(AssociationAttribute)) || !mi.IsManyToMany) continue;
+				IntermediateClassInfo link = (IntermediateClassInfo)mi.IntermediateClass;
+				XPMemberInfo partnerField = link.GetFieldInfo(mi);
+				foreach(IXPSimpleObject row in LoadObjects(link, new BinaryOperator(link.GetFieldInfo(mi.ManyToManyRelatedProperty).Name, obj), null, null, true, false)) {
+					IXPSimpleObject partner = (IXPSimpleObject)partnerField.GetValue(row);
+					XPMemberInfo mark = partner == null ? null : partner.ClassInfo.DeletedMarkMember;
+					if(partner != null && (mark == null || mark.GetValue(partner) == null)) return true;
+					links.Add(row);
+				}
+			}
+			return false;
 		}
 		#endregion
 

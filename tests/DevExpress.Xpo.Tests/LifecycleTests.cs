@@ -110,14 +110,17 @@ namespace DevExpress.Xpo.Tests {
 		public void PurgeRemovesDeletedRowsThatNothingRefersTo() {
 			BookingStatus unused = new BookingStatus("Unused", 5);
 			BookingStatus used = new BookingStatus("Used", 6);
+			Table table = new Table();
+			table.Name = "7";
 			Booking booking = new Booking();
 			booking.Status = used;
+			booking.Tables.Add(table);
 			booking.Save();
 			unused.Save();
-			unused.Delete();
-			unused.Save();
-			used.Delete();
-			used.Save();
+			foreach(XPCustomObject obj in new XPCustomObject[] { unused, used, table }) {
+				obj.Delete();
+				obj.Save();
+			}
 			XPClassInfo info = session.GetClassInfo(typeof(BookingStatus));
 			Assert.Empty(Database.Fresh(session).GetObjects(info, null, null, null, false));
 
@@ -126,11 +129,22 @@ namespace DevExpress.Xpo.Tests {
 			Assert.Single(left);
 			Assert.Equal("Used", ((BookingStatus)new ArrayList(left)[0]).Description);
 			Assert.True(session.IsNewObject(unused));
-			// the purged key can be stored again
+			// a purged key is stored again; a kept one (still referred to) is taken over by the new object
 			BookingStatus again = new BookingStatus("Unused again", 5);
 			again.Oid = unused.Oid;
 			again.Save();
-			Assert.Equal("Unused again", Reload<BookingStatus>(Database.Fresh(session), unused.Oid).Description);
+			BookingStatus back = new BookingStatus("Used again", 6);
+			back.Oid = used.Oid;
+			back.Save();
+			Table tableAgain = new Table();
+			tableAgain.Oid = table.Oid;
+			tableAgain.Name = "7a";
+			tableAgain.Save();
+			Session fresh = Database.Fresh(session);
+			Assert.Equal("7a", Reload<Booking>(fresh, booking.Oid).TableString);
+			Assert.Equal("Unused again", Reload<BookingStatus>(fresh, unused.Oid).Description);
+			Assert.Equal("Used again", Reload<Booking>(fresh, booking.Oid).Status.Description);
+			Assert.Equal(2, fresh.GetObjects(info, null, null, null, false).Count);
 		}
 
 		[Fact]
