@@ -23,6 +23,7 @@ namespace DevExpress.Xpo {
 		IXPSimpleObject owner;
 		XPMemberInfo ownerMember;
 		ArrayList links;
+		ArrayList touched = new ArrayList();
 		CollectionBindingBehavior bindingBehavior = CollectionBindingBehavior.AllowNew | CollectionBindingBehavior.AllowRemove;
 		public event ListChangedEventHandler ListChanged;
 
@@ -116,7 +117,10 @@ namespace DevExpress.Xpo {
 			Load();
 			int index = IndexOf(theObject);
 			if(index >= 0) return index;
-			if(owner != null && links == null) ownerMember.GetAssociatedProperty().SetValue((IXPSimpleObject)theObject, owner);
+			if(owner != null && links == null) {
+				ownerMember.GetAssociatedProperty().SetValue((IXPSimpleObject)theObject, owner);
+				touched.Add(theObject);
+			}
 			index = sorting.Count > 0 ? new XPCollectionCompare(sorting, false, objects, true).GetPos(theObject) : objects.Count;
 			objects.Insert(index, theObject);
 			OnListChanged(ListChangedType.ItemAdded, index);
@@ -132,6 +136,7 @@ namespace DevExpress.Xpo {
 			if(owner != null && links == null) {
 				XPMemberInfo back = ownerMember.GetAssociatedProperty();
 				if(ReferenceEquals(back.GetValue((IXPSimpleObject)theObject), owner)) back.SetValue((IXPSimpleObject)theObject, null);
+				touched.Add(theObject);
 			}
 			OnListChanged(ListChangedType.ItemDeleted, index);
 		}
@@ -153,11 +158,21 @@ namespace DevExpress.Xpo {
 			return new ArrayList(objects).GetEnumerator();
 		}
 		/// <summary>
-		/// After the owner is saved: saves aggregated elements, and for a many-to-many collection inserts the
-		/// link rows of added elements and deletes those of removed ones.
+		/// After the owner is saved: saves the elements added or removed since (a part removed from an
+		/// aggregated collection is deleted) and all aggregated elements; for a many-to-many collection inserts
+		/// the link rows of added elements and deletes those of removed ones.
 		/// </summary>
 		internal void SaveOwned() {
 			if(ownerMember == null) return;
+			XPMemberInfo back = links == null ? ownerMember.GetAssociatedProperty() : null;
+			foreach(IXPSimpleObject obj in touched.ToArray()) {
+				if(IndexOf(obj) >= 0) session.Save(obj);
+				else if(!session.IsNewObject(obj)) {
+					if(ownerMember.IsAggregated && back.GetValue(obj) == null) session.Delete(obj);
+					else session.Save(obj);
+				}
+			}
+			touched.Clear();
 			if(ownerMember.IsAggregated || links != null)
 				foreach(IXPSimpleObject obj in new ArrayList(objects))
 					if(ownerMember.IsAggregated || session.IsNewObject(obj)) session.Save(obj);

@@ -73,7 +73,7 @@ namespace DevExpress.Xpo.Tests {
 
 			location.OutletCollection.Remove(outlet);
 			Assert.Null(outlet.ParentLocation);
-			outlet.Save();
+			location.Save();
 			loaded = (Location)Database.Fresh(session).GetObjectByKey(session.GetClassInfo(typeof(Location)), location.OID);
 			Assert.Equal(0, loaded.OutletCollection.Count);
 		}

@@ -87,11 +87,19 @@ namespace DevExpress.Xpo.Tests {
 			Assert.Same(loaded, loaded.DefaultAddress.Guest);
 			Assert.Equal(12.5f, ((Activity)loaded.ActivityCollection[0]).AmountSpent);
 
+			Address second = new Address();
+			second.Street = "2 Low Road";
+			guest.AddressCollection.Add(second);
+			guest.Save();
+			guest.AddressCollection.Remove(second);
+			guest.Save();
+			Assert.Equal(1, Reload<Guest>(Database.Fresh(session), guest.Oid).AddressCollection.Count);
+
 			guest.Delete();
 			Session after = Database.Fresh(session);
 			Assert.Null(after.FindObject(typeof(Guest), new BinaryOperator("LastName", "Smith")));
 			Assert.Empty(after.GetObjects(after.GetClassInfo(typeof(Address)), null, null, null, false));
-			Assert.Single(after.GetObjects(after.GetClassInfo(typeof(Address)), null, null, null, true));
+			Assert.Equal(2, after.GetObjects(after.GetClassInfo(typeof(Address)), null, null, null, true).Count);
 		}
 
 		[Fact]
