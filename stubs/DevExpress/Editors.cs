@@ -630,6 +630,7 @@ namespace DevExpress.XtraEditors {
 				inner.Controls.Add(b);
 			}
 			ShowSelection();
+			UpdateDisplay();
 		}
 		void ShowSelection() {
 			for(int i = 0; i < inner.Controls.Count; i++) ((RadioButton)inner.Controls[i]).Checked = i == selectedIndex;
