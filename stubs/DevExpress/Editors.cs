@@ -93,8 +93,8 @@ namespace DevExpress.XtraEditors {
 			return inner != null ? inner.Focus() : base.Focus();
 		}
 		protected override void OnKeyDown(KeyEventArgs e) {
-			base.OnKeyDown(e);
 			if(e.KeyCode == Keys.Enter) CommitText();
+			base.OnKeyDown(e);
 		}
 		protected override Size DefaultSize {
 			get { return new Size(100, 20); }
@@ -530,6 +530,14 @@ namespace DevExpress.XtraEditors {
 			lastIndex = Combo.SelectedIndex;
 			if(SelectedIndexChanged != null) SelectedIndexChanged(this, EventArgs.Empty);
 			if(SelectedValueChanged != null) SelectedValueChanged(this, EventArgs.Empty);
+		}
+		/// <summary>Setting the text chooses the item of that text, or holds the text itself as the value.</summary>
+		public override string Text {
+			get { return base.Text; }
+			set {
+				if(inner == null) base.Text = value;
+				else EditValue = value;
+			}
 		}
 		public int SelectedIndex {
 			get { return Combo.SelectedIndex; }
