@@ -59,8 +59,8 @@ namespace DevExpress.Xpo {
 
 		public void Load() {
 			if(isLoaded) return;
-			isLoaded = true;
 			objects = new ArrayList(session.GetObjects(classInfo, criteria, sorting, null, false));
+			isLoaded = true;
 			Sort();
 			if(links != null) links = new ArrayList(objects);
 			OnListChanged(ListChangedType.Reset, -1);
