@@ -58,6 +58,7 @@ Public Class OutletSettings
             Dim HoliDay As Concept.Objects.Mapping.HolidaySchedule
             HoliDay = Me.GridView1.GetRow(Me.GridView1.FocusedRowHandle)
             Me.Outlet.HolidaySchedule.Remove(HoliDay)
+            Repository.RemovedObjects.Add(HoliDay)
         End If
     End Sub
 

@@ -7,6 +7,11 @@ Public Class Repository
     Public Shared GuestDataAdapter As DevExpress.Xpo.XtraData.XpoXtraDataAdapter
     Public Shared BookingStatusCollection As DevExpress.Xpo.XPCollection
     Public Shared LocationCollection As DevExpress.Xpo.XPCollection
+    ''' <summary>
+    ''' Locations, outlets, sections, tables and holidays taken out in the Settings dialogs;
+    ''' SaveLocations deletes them.
+    ''' </summary>
+    Public Shared RemovedObjects As New ArrayList
 
     ''' <summary>
     ''' Each call replaces the collection and adapter, sorted ascending by DisplayAs. Anything
@@ -29,7 +34,8 @@ Public Class Repository
     End Sub
 
     ''' <summary>
-    ''' Each level is saved before its children: location, then outlet, section, table.
+    ''' Deletes the removed objects, then saves each level before its children: location, then
+    ''' outlet, section, table, with the weekly and holiday schedules of outlets and sections.
     ''' </summary>
     Public Shared Sub SaveLocations()
 
@@ -39,6 +45,11 @@ Public Class Repository
         Dim table As Objects.Mapping.Table
 
 
+        For Each removed As DevExpress.Xpo.XPBaseObject In RemovedObjects
+            removed.Delete()
+        Next
+        RemovedObjects.Clear()
+
         For Each location In LocationCollection
 
             location.Save()
@@ -46,10 +57,22 @@ Public Class Repository
             For Each outlet In location.OutletCollection
 
                 outlet.Save()
+                For Each schedule As Objects.Mapping.RegularSchedule In outlet.RegularSchedule
+                    schedule.Save()
+                Next
+                For Each holiday As Objects.Mapping.HolidaySchedule In outlet.HolidaySchedule
+                    holiday.Save()
+                Next
 
                 For Each section In outlet.SectionCollection
 
                     section.Save()
+                    For Each schedule As Objects.Mapping.RegularSchedule In section.RegularSchedule
+                        schedule.Save()
+                    Next
+                    For Each holiday As Objects.Mapping.HolidaySchedule In section.HolidaySchedule
+                        holiday.Save()
+                    Next
 
                     For Each table In section.TableCollection
 

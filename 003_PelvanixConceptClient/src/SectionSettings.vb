@@ -67,6 +67,7 @@ Public Class SectionSettings
            If (MessageBox.Show("Are you sure that you want to remove this scheduled Holiday?", "Confirm delete?", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = System.Windows.Forms.DialogResult.Yes) Then
                Dim Holiday As HolidaySchedule = CType(GridView1.GetRow(GridView1.FocusedRowHandle), HolidaySchedule)
                Section.HolidaySchedule.Remove(Holiday)
+               Repository.RemovedObjects.Add(Holiday)
            End If
        End Sub
 
@@ -153,6 +154,7 @@ Public Class SectionSettings
    Private Sub btnRemoveTable_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemoveTable.Click
        Dim Table As Table = lvTables.SelectedItems.Item(0).Tag
        Section.TableCollection.Remove(Table)
+       Repository.RemovedObjects.Add(Table)
        lvTables.Items.Remove(lvTables.SelectedItems.Item(0))
    End Sub
 #End Region

@@ -256,12 +256,13 @@ Public Class Settings
         If result = Windows.Forms.DialogResult.Yes Then
             Dim rOutlet As Outlet = cSection.ParentOutlet
             rOutlet.SectionCollection.Remove(cSection)
+            Repository.RemovedObjects.Add(cSection)
             lvSections.Items.Remove(lvSections.SelectedItems(0))
         End If
     End Sub
     Private Sub btnOutletRemove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOutletRemove.Click
         ' check for Licensing limitations
-        If MainForm.License.Type <> "Professional" Then
+        If MainForm.License.Type = "Express" Then
             ShowLicensingLimitationMessage("Professional")
             Exit Sub
         End If
@@ -274,6 +275,7 @@ Public Class Settings
         If result = Windows.Forms.DialogResult.Yes Then
             Dim rLocation As Location = cOutlet.ParentLocation
             rLocation.OutletCollection.Remove(cOutlet)
+            Repository.RemovedObjects.Add(cOutlet)
             Me.lvOutlets.Items.Remove(lvOutlets.SelectedItems(0))
         End If
     End Sub
@@ -288,7 +290,12 @@ Public Class Settings
 
         Dim Message As String = "Are you sure that you want to delete " + cLocation.Name + " ?"
         ' delete prompt
-        Dim result As DialogResult = MessageBox.Show(Message, "Delete Outlet?", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
+        Dim result As DialogResult = MessageBox.Show(Message, "Delete Location?", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
+        If result = Windows.Forms.DialogResult.Yes Then
+            Repository.LocationCollection.Remove(cLocation)
+            Repository.RemovedObjects.Add(cLocation)
+            ShowLocations()
+        End If
     End Sub
     Private Sub btnLocationProperties_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLocationProperties.Click
         ' check for Licensing limitations
@@ -365,5 +372,6 @@ Public Class Settings
         ' Reloads the location collection so edits made here are not kept; Escape runs this too,
         ' since btnCancel is the form's CancelButton.
         Repository.LocationCollection.Reload()
+        Repository.RemovedObjects.Clear()
     End Sub
 End Class
