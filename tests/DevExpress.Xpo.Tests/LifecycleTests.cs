@@ -76,6 +76,7 @@ namespace DevExpress.Xpo.Tests {
 			guest.DefaultAddress = address;
 			Activity activity = new Activity();
 			activity.AmountSpent = 12.5f;
+			activity.FollowUpDate = new DateTime(2024, 5, 6);
 			guest.ActivityCollection.Add(activity);
 			guest.Save();
 
@@ -86,6 +87,8 @@ namespace DevExpress.Xpo.Tests {
 			Assert.Same(loaded.DefaultAddress, loaded.AddressCollection[0]);
 			Assert.Same(loaded, loaded.DefaultAddress.Guest);
 			Assert.Equal(12.5f, ((Activity)loaded.ActivityCollection[0]).AmountSpent);
+			Assert.Equal(new DateTime(2024, 5, 6), ((Activity)loaded.ActivityCollection[0]).FollowUpDate);
+			Assert.Null(loaded.LastVisit);
 
 			Address second = new Address();
 			second.Street = "2 Low Road";

@@ -51,7 +51,7 @@ Namespace Objects.Guests
             End Set
         End Property
 
-        Private _followUpDate As Date
+        <Persistent("FollowUpDate")> Private _followUpDate As Date
         <Association("GuestActivities")> Public Guest As Guest
     End Class
 End Namespace

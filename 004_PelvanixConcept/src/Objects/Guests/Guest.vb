@@ -22,7 +22,7 @@ Namespace Objects.Guests
         Public Photo As Byte()
         Public MemberSince As Date
         Private persistentID_ As Guid
-        Private LastVisitCore As Date
+        <Persistent("LastVisit")> Private LastVisitCore As Date
         'should be added to the member object
         <Size(-1)> Public Children As String
 
