@@ -379,7 +379,8 @@ namespace DevExpress.XtraEditors {
 		protected override void CommitText() {
 			DateTime d;
 			if(Text.Trim().Length == 0) EditValue = null;
-			else if(DateTime.TryParseExact(Text, Properties.EditFormat.FormatString ?? "", CultureInfo.CurrentCulture, DateTimeStyles.None, out d)
+			else if(DateTime.TryParseExact(Text, Properties.EditFormat.FormatString, CultureInfo.CurrentCulture, DateTimeStyles.AllowWhiteSpaces, out d)
+				|| DateTime.TryParseExact(Text, Properties.DisplayFormat.FormatString, CultureInfo.CurrentCulture, DateTimeStyles.AllowWhiteSpaces, out d)
 				|| DateTime.TryParse(Text, CultureInfo.CurrentCulture, DateTimeStyles.None, out d)) DateTime = d;
 			UpdateDisplay();
 		}
