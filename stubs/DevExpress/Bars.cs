@@ -60,11 +60,7 @@ namespace DevExpress.XtraBars {
 	}
 	public class BarManagerCategory {
 		public BarManagerCategory(string name, Guid guid) {
-			Name = name;
-			Guid = guid;
 		}
-		public string Name { get; private set; }
-		public Guid Guid { get; private set; }
 	}
 	public class BarManagerCategoryCollection : CollectionBase {
 		public void AddRange(BarManagerCategory[] categories) {
@@ -112,10 +108,10 @@ namespace DevExpress.XtraBars {
 			Visible = visible;
 			if((userDefines & BarLinkUserDefines.Width) != 0 && useWidth) Width = width;
 		}
-		public BarItem Item { get; private set; }
-		public bool BeginGroup { get; private set; }
-		public bool Visible { get; private set; }
-		public int Width { get; private set; }
+		internal BarItem Item { get; private set; }
+		internal bool BeginGroup { get; private set; }
+		internal bool Visible { get; private set; }
+		internal int Width { get; private set; }
 	}
 	public class LinksInfo : NotifyingCollection {
 		public int Add(LinkPersistInfo info) {
@@ -140,7 +136,7 @@ namespace DevExpress.XtraBars {
 		/// <summary>The strip items now showing this item.</summary>
 		internal readonly List<ToolStripItem> Views = new List<ToolStripItem>();
 		public event ItemClickEventHandler ItemClick;
-		public BarManager Manager { get; internal set; }
+		internal BarManager Manager { get; set; }
 		public string Name { get; set; }
 		public int Id { get; set; }
 		public Guid CategoryGuid { get; set; }
@@ -390,7 +386,7 @@ namespace DevExpress.XtraBars {
 		public Size FloatSize { get; set; }
 		public BarOptions OptionsBar { get; } = new BarOptions();
 		public LinksInfo LinksPersistInfo { get; } = new LinksInfo();
-		public BarManager Manager { get; internal set; }
+		internal BarManager Manager { get; set; }
 		internal ToolStrip Strip;
 		internal ToolStrip CreateStrip() {
 			bool menu = Manager.MainMenu == this;

@@ -47,28 +47,17 @@ namespace DevExpress.XtraEditors.Controls {
 			get { return List[index]; }
 			set { List[index] = value; }
 		}
-		public int IndexOf(object item) {
-			return List.IndexOf(item);
-		}
-		public void Remove(object item) {
-			List.Remove(item);
-		}
 	}
 
 	public class EditorButton {
-		public EditorButton() : this(ButtonPredefines.Ellipsis) {
+		public EditorButton() {
 		}
 		public EditorButton(ButtonPredefines kind) {
-			Kind = kind;
 		}
-		public ButtonPredefines Kind { get; set; }
 	}
 	public class EditorButtonCollection : NotifyingCollection {
 		public void AddRange(EditorButton[] buttons) {
 			foreach(EditorButton b in buttons) List.Add(b);
-		}
-		public EditorButton this[int index] {
-			get { return (EditorButton)List[index]; }
 		}
 	}
 

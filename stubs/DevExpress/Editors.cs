@@ -86,7 +86,7 @@ namespace DevExpress.XtraEditors {
 		/// <summary>Takes what the user typed into EditValue (when the editor is left or Enter is pressed).</summary>
 		protected virtual void CommitText() {
 		}
-		public virtual string DisplayText {
+		protected virtual string DisplayText {
 			get { return PropertiesCore.GetDisplayText(EditValue); }
 		}
 		public new bool Focus() {
@@ -151,7 +151,7 @@ namespace DevExpress.XtraEditors {
 				syncing = false;
 			}
 		}
-		public override string DisplayText {
+		protected override string DisplayText {
 			get { return EditValue is string ? (string)EditValue : base.DisplayText; }
 		}
 	}
@@ -327,7 +327,7 @@ namespace DevExpress.XtraEditors {
 		protected virtual Control GetPopupControl() {
 			return null;
 		}
-		public bool IsPopupOpen {
+		bool IsPopupOpen {
 			get { return dropDown != null && dropDown.Visible; }
 		}
 		public void ShowPopup() {
@@ -442,7 +442,7 @@ namespace DevExpress.XtraEditors {
 			EditValue = e.Value;
 			UpdateDisplay();
 		}
-		public override string DisplayText {
+		protected override string DisplayText {
 			get {
 				QueryDisplayTextEventArgs e = new QueryDisplayTextEventArgs(EditValue, base.DisplayText);
 				if(QueryDisplayText != null) QueryDisplayText(this, e);
@@ -579,7 +579,7 @@ namespace DevExpress.XtraEditors {
 			get { return Box.CheckState; }
 			set { Box.CheckState = value; }
 		}
-		public bool Checked {
+		bool Checked {
 			get { return Box.Checked; }
 			set { Box.CheckState = value ? CheckState.Checked : CheckState.Unchecked; }
 		}
