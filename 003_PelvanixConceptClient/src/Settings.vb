@@ -236,13 +236,15 @@ Public Class Settings
         Dim secf As New SectionSettings
         secf.Section = uSection
         ' The section joins its outlet's collection and the list only when the dialog returns OK;
-        ' on any other result it is not added, though ParentOutlet is already set.
+        ' on any other result the section, stored with its default schedules, is deleted.
         If secf.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             rOutlet.SectionCollection.Add(uSection)
             Dim litem As New SectionListItem
             litem.Text = uSection.Name
             litem.Section = uSection
             Me.lvSections.Items.Add(litem)
+        Else
+            uSection.Delete()
         End If
     End Sub
 

@@ -394,6 +394,18 @@ Public Class SettingsJobsTests
         Assert.NotNull(FindSection("Dining Room"))
     End Sub
 
+    <Fact()> Public Sub CancelledNewSectionIsNotStored()
+        Using settings As Settings = OpenSettings()
+            settings.TabControl1.SelectedTab = settings.tabSections
+            WhenShown("SectionSettings", Sub(form) CType(form, SectionSettings).btnCancel.PerformClick())
+            settings.btnSectionAdd.PerformClick()
+            Assert.Equal(New String() {"Dining Room"}, Texts(settings.lvSections))
+            settings.btnOk.PerformClick()
+        End Using
+        Reload()
+        Assert.Equal(1, FindSection("Dining Room").ParentOutlet.SectionCollection.Count)
+    End Sub
+
     <Fact()> Public Sub EditionsLimitLocationsAndOutlets()
         Client.Start("Professional")
         Using settings As Settings = OpenSettings()
