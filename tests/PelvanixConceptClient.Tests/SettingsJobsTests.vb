@@ -386,8 +386,7 @@ Public Class SettingsJobsTests
             settings.btnCancel.PerformClick()
         End Using
         Assert.Equal(1, Repository.LocationCollection.Count)
-        ' A later OK, here in a new session, deletes nothing that was removed before Cancel.
-        Reload()
+        ' A later OK stores nothing that was removed before Cancel.
         Repository.SaveLocations()
         Reload()
         Assert.Equal(1, Repository.LocationCollection.Count)
