@@ -81,6 +81,7 @@ namespace DevExpress.Xpo {
 		XPObjectTypesManager typesManager;
 		ArrayList saving = new ArrayList();
 		ArrayList fixups;
+		ArrayList owners;
 		Hashtable purged = new Hashtable(ReferenceComparer.Instance);
 
 		public Session() : this(defaultDictionary) { }
@@ -305,20 +306,29 @@ namespace DevExpress.Xpo {
 		#region saving
 		/// <summary>
 		/// Saves the object at once: new referenced objects first, then an insert (new) or an update checked
-		/// against the lock version, then the owned collections (aggregated elements, many-to-many links).
-		/// References within a cycle are written as NULL first and set by a second update.
+		/// against the lock version, then the owned collections (aggregated elements, many-to-many links) of
+		/// every object saved, in the order they were saved, so an element saved before its new owner keeps its
+		/// place in the owner's collection. References within a cycle are written as NULL first and set by a
+		/// second update.
 		/// </summary>
 		public void Save(object theObject) {
 			bool outer = saving.Count == 0;
-			if(outer) fixups = new ArrayList();
+			if(outer) {
+				fixups = new ArrayList();
+				owners = new ArrayList();
+			}
 			try {
 				SaveObject((IXPSimpleObject)theObject);
-				if(outer)
+				if(outer) {
+					for(int i = 0; i < owners.Count; i++)
+						foreach(XPCollection collection in ((XPBaseObject)owners[i]).OwnedCollections) collection.SaveOwned();
 					foreach(IXPSimpleObject obj in fixups) UpdateObject(obj);
+				}
 			} finally {
 				if(outer) {
 					saving.Clear();
 					fixups = null;
+					owners = null;
 				}
 			}
 		}
@@ -347,9 +357,7 @@ namespace DevExpress.Xpo {
 			if(isNew) InsertObject(obj);
 			else UpdateObject(obj);
 			if(fixup) fixups.Add(obj);
-			XPBaseObject baseObject = obj as XPBaseObject;
-			if(baseObject != null)
-				foreach(XPCollection collection in baseObject.OwnedCollections) collection.SaveOwned();
+			if(obj is XPBaseObject) owners.Add(obj);
 		}
 		/// <summary>
 		/// An empty Guid key gets a new Guid; an int key is left to the database's identity.

@@ -79,6 +79,18 @@ namespace DevExpress.Xpo.Tests {
 		}
 
 		[Fact]
+		public void AnElementSavedBeforeItsNewOwnerKeepsItsPlaceInTheCollection() {
+			Outlet outlet = new Outlet("Terrace");
+			for(int day = 1; day <= 3; day++)
+				outlet.RegularSchedule.Add(new RegularSchedule("Day " + day, day, true, true, DateTime.Today, DateTime.Today, null, outlet));
+			((RegularSchedule)outlet.RegularSchedule[0]).Save();
+
+			Session fresh = Database.Fresh(session);
+			Outlet loaded = (Outlet)fresh.GetObjectByKey(fresh.GetClassInfo(typeof(Outlet)), outlet.OID);
+			Assert.Equal("Day 1,Day 2,Day 3", string.Join(",", Array.ConvertAll(new ArrayList(loaded.RegularSchedule).ToArray(), o => ((RegularSchedule)o).Name)));
+		}
+
+		[Fact]
 		public void ManyToManyLinksAreWrittenAndRemoved() {
 			Table four = new Table();
 			four.Name = "4";
