@@ -317,6 +317,8 @@ Partial Public Class Profile
             cmbNameDisplayAs.SelectedIndex = 0
         End If
 
+        ' The guest's own full name, as shown on opening or after CheckName, keeps its name parts.
+        If txtFullName.Text = Guest.FullName Then Exit Sub
         Guest.FirstName = _lastname
         Guest.LastName = _firstname
 
