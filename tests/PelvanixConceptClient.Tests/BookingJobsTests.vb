@@ -1,0 +1,419 @@
+''' <summary>
+''' The booking jobs as a user runs them behind the licence check: the Booking Explorer with the
+''' shell's commands, the booking dialog, the daily report, on what MainForm_Load seeds (the
+''' booking statuses and the sample venue: Dining Room, tables 10, 11 and 12, open 9:00-21:00).
+''' Each test books its own days.
+''' </summary>
+Public Class BookingJobsTests
+
+    Private Shared info As ModuleInfo
+    Private Shared panel As MyPanel
+    Private Shared section As Section
+    Private Shared guest As Guest
+    Private Shared failure As Exception
+
+    Public Sub New()
+        Client.Start()
+        If info IsNot Nothing Then Return
+        Dim shell As MainForm = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(MainForm)), MainForm)
+        GC.SuppressFinalize(shell)
+        shell.CheckForFiles()
+        For Each l As Location In Repository.LocationCollection
+            If l.Name = "Main Location" Then section = CType(CType(l.OutletCollection(0), Outlet).SectionCollection(0), Section)
+        Next
+        guest = New Guest
+        guest.FirstName = "Ada"
+        guest.LastName = "Booker"
+        guest.DisplayAs = "Booker, Ada"
+        guest.Save()
+        Repository.GuestCollection.Add(guest)
+        ' The shell's booking commands and one check button per status, as MainForm registers them.
+        For Each key As String In New String() {"BookingNew", "GuestPrint", "BookingDate", "BookingDate2", "LocationChanged", "BookingViewMenu", "BookingSingleDayView", "BookingMultiDayView"}
+            Dim item As BarItem = If(key.StartsWith("BookingDate") OrElse key = "LocationChanged", CType(New BarEditItem, BarItem), New BarButtonItem)
+            If (New Actions)(key) Is Nothing Then Actions.RegisterAction(key, New BarItemAction(item))
+        Next
+        For Each status As BookingStatus In Repository.BookingStatusCollection
+            Dim b As New BarButtonItem
+            b.ButtonStyle = BarButtonStyle.Check
+            b.Down = True
+            Actions.RegisterAction(status.Oid, New BarItemAction(b))
+        Next
+        ModuleInfoCollection.Add("Booking Explorer (booking jobs)", GetType(BookingExplorer))
+        info = ModuleInfoCollection.Instance("Booking Explorer (booking jobs)")
+        Dim form As New Form
+        form.Size = New Size(1000, 600)
+        panel = New MyPanel
+        panel.Dock = DockStyle.Fill
+        form.Controls.Add(panel)
+        form.Show()
+    End Sub
+
+#Region " The user's means "
+
+    Private Shared Function Explorer() As BookingExplorer
+        ModuleInfoCollection.ShowModule(info, panel)
+        Application.DoEvents()
+        Return CType(info.Module, BookingExplorer)
+    End Function
+
+    ''' <summary>
+    ''' The shell command of that key, as its toolbar item raises it.
+    ''' </summary>
+    Private Shared Sub Command(ByVal key As Object)
+        Dim action As BarItemAction = CType((New Actions)(key), BarItemAction)
+        Actions.PerformAction(action, action.Item, EventArgs.Empty)
+        Rethrow()
+    End Sub
+
+    Private Shared Sub SetEdit(ByVal key As String, ByVal value As Object)
+        CType(CType((New Actions)(key), BarItemAction).Item, BarEditItem).EditValue = value
+    End Sub
+
+    Private Shared Function Rows(ByVal ex As BookingExplorer) As List(Of Booking)
+        Dim list As New List(Of Booking)
+        For Each b As Booking In CType(ex.gridBookings.DataSource, IList)
+            list.Add(b)
+        Next
+        Return list
+    End Function
+
+    ''' <summary>
+    ''' Runs act on the first visible form that fits, from inside the modal loop that shows it.
+    ''' </summary>
+    Private Shared Sub WhenShown(ByVal fits As Func(Of Form, Boolean), ByVal act As System.Action(Of Form))
+        Dim timer As New System.Windows.Forms.Timer
+        timer.Interval = 50
+        AddHandler timer.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms
+                                       If f.Visible AndAlso fits(f) Then
+                                           timer.Stop()
+                                           Try
+                                               act(f)
+                                           Catch ex As Exception
+                                               failure = ex
+                                               f.Close()
+                                           End Try
+                                           Return
+                                       End If
+                                   Next
+                               End Sub
+        timer.Start()
+    End Sub
+
+    Private Shared Sub Rethrow()
+        Dim ex As Exception = failure
+        failure = Nothing
+        If ex IsNot Nothing Then Throw New Exception("in a dialog", ex)
+    End Sub
+
+    ''' <summary>
+    ''' Answers the next message box with its button of that text; returns the box's caption.
+    ''' </summary>
+    Private Shared Function Answer(ByVal button As String) As Func(Of String)
+        Dim caption As String = Nothing
+        WhenShown(Function(f) f.GetType.Name = "MessageBoxForm", Sub(f)
+                                                                    caption = f.Text
+                                                                    For Each c As Control In f.Controls
+                                                                        If TypeOf c Is Button AndAlso c.Text.Replace("&", "") = button Then CType(c, Button).PerformClick()
+                                                                    Next
+                                                                End Sub)
+        Return Function() caption
+    End Function
+
+    Private Shared Sub Tool(ByVal f As Control, ByVal key As String)
+        For Each c As Control In f.Controls
+            Dim strip As ToolStrip = TryCast(c, ToolStrip)
+            If strip IsNot Nothing Then
+                For Each item As ToolStripItem In strip.Items
+                    Dim tool As Infragistics.Win.UltraWinToolbars.ToolBase = TryCast(item.Tag, Infragistics.Win.UltraWinToolbars.ToolBase)
+                    If tool IsNot Nothing AndAlso tool.Key = key Then item.PerformClick() : Return
+                Next
+            End If
+            Tool(c, key)
+        Next
+    End Sub
+
+    Private Shared Sub DoubleClick(ByVal c As Control)
+        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(c, New Object() {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>
+    ''' Double-clicks the explorer's row of that booking, with the mouse on its Section cell.
+    ''' </summary>
+    Private Shared Sub DoubleClickRow(ByVal ex As BookingExplorer, ByVal b As Booking)
+        Dim handle As Integer = Rows(ex).IndexOf(b)
+        ex.GridView1.FocusedRowHandle = handle
+        For y As Integer = 0 To ex.gridBookings.Height
+            Dim hit As DevExpress.XtraGrid.Views.Grid.ViewInfo.GridHitInfo = ex.GridView1.CalcHitInfo(New Point(350, y))
+            If hit.InRow AndAlso hit.RowHandle = handle Then
+                Cursor.Position = ex.gridBookings.PointToScreen(New Point(350, y + 2))
+                Exit For
+            End If
+        Next
+        DoubleClick(ex.gridBookings)
+        Rethrow()
+    End Sub
+
+    Private Shared Sub PickSection(ByVal dlg As BookingDialog, ByVal s As Section)
+        dlg.popupLocation.ShowPopup()
+        Dim browser As LocationBrowser = CType(dlg.popupLocation.Properties.PopupControl, LocationBrowser)
+        browser.SelectSection(s)
+        DoubleClick(browser.TreeView1)
+    End Sub
+
+    Private Shared Sub PickGuest(ByVal dlg As BookingDialog, ByVal g As Guest)
+        dlg.popupGuests.ShowPopup()
+        dlg.GridView1.FocusedRowHandle = dlg.GridView1.LocateByValue(0, dlg.gcOid, g.Oid)
+        DoubleClick(dlg.gridGuests)
+    End Sub
+
+    Private Shared Sub PickTime(ByVal dlg As BookingDialog, ByVal time As TimeSpan)
+        For Each item As TimeComboItem In dlg.cmbTime.Properties.Items
+            If item.Time = time Then dlg.cmbTime.SelectedItem = item
+        Next
+    End Sub
+
+    Private Shared Function TableNode(ByVal dlg As BookingDialog, ByVal name As String) As Infragistics.Win.UltraWinTree.UltraTreeNode
+        For Each node As Infragistics.Win.UltraWinTree.UltraTreeNode In dlg.UltraTree1.Nodes
+            If CType(node.Tag, Table).Name = name Then Return node
+        Next
+        Return Nothing
+    End Function
+
+    Private Shared Function FindTable(ByVal name As String) As Table
+        For Each t As Table In section.TableCollection
+            If t.Name = name Then Return t
+        Next
+        Return Nothing
+    End Function
+
+    Private Shared Function Status(ByVal description As String) As BookingStatus
+        For Each s As BookingStatus In Repository.BookingStatusCollection
+            If s.Description = description Then Return s
+        Next
+        Return Nothing
+    End Function
+
+    Private Shared Function Book(ByVal day As Date, ByVal time As TimeSpan, ByVal state As String, Optional ByVal s As Section = Nothing, Optional ByVal tableName As String = Nothing) As Booking
+        Dim b As New Booking
+        b.Type = Booking.BookingType.Booking
+        b.Guest = guest
+        b.Section = If(s, section)
+        b.Outlet = b.Section.ParentOutlet
+        b.Location = b.Outlet.ParentLocation
+        b.Date = day
+        b.Time = day.Add(time)
+        b.TurnMinutes = 90
+        b.Size = 2
+        b.Status = Status(state)
+        If tableName IsNot Nothing Then b.Tables.Add(FindTable(tableName))
+        b.Save()
+        Return b
+    End Function
+
+    Private Shared Function Stored(ByVal b As Booking) As Booking
+        Dim fresh As New Session
+        fresh.ConnectionString = Session.DefaultSession.ConnectionString
+        Return CType(fresh.GetObjectByKey(GetType(Booking), b.Oid), Booking)
+    End Function
+
+    Private Shared Function OneDay(ByVal ex As BookingExplorer, ByVal day As Date) As List(Of Booking)
+        Command("BookingSingleDayView")
+        SetEdit("BookingDate", day)
+        Return Rows(ex)
+    End Function
+
+#End Region
+
+#Region " Jobs "
+
+    <Fact()> Public Sub ExplorerListsTheDaysBookingsOfVisibleStatuses()
+        Dim ex As BookingExplorer = Explorer()
+        Dim day As New Date(2031, 3, 3)
+        Dim late As Booking = Book(day, New TimeSpan(20, 0, 0), "Booked")
+        Dim early As Booking = Book(day, New TimeSpan(18, 0, 0), "Seated")
+        Book(day.AddDays(1), New TimeSpan(18, 0, 0), "Booked")
+        Assert.Equal(New Booking() {early, late}, OneDay(ex, day).ToArray)
+    End Sub
+
+    <Fact()> Public Sub MultiDayViewListsTheRange()
+        Dim ex As BookingExplorer = Explorer()
+        Dim day As New Date(2031, 3, 10)
+        Dim first As Booking = Book(day, New TimeSpan(19, 0, 0), "Booked")
+        Dim last As Booking = Book(day.AddDays(2), New TimeSpan(19, 0, 0), "Booked")
+        Book(day.AddDays(3), New TimeSpan(19, 0, 0), "Booked")
+        OneDay(ex, day)
+        Command("BookingMultiDayView")
+        SetEdit("BookingDate2", day.AddDays(2))
+        Assert.Equal(New Booking() {first, last}, Rows(ex).ToArray)
+        Assert.True(ex.gcDate.VisibleIndex >= 0)
+        Command("BookingSingleDayView")
+        Assert.Equal(New Booking() {first}, Rows(ex).ToArray)
+    End Sub
+
+    <Fact()> Public Sub LocationPickerFiltersByItsLevel()
+        Dim ex As BookingExplorer = Explorer()
+        Dim day As New Date(2031, 3, 17)
+        Dim other As New Location("Harbour")
+        Dim otherOutlet As New Outlet("Harbour Bar")
+        other.OutletCollection.Add(otherOutlet)
+        Dim otherSection As New Section("Deck")
+        otherOutlet.SectionCollection.Add(otherSection)
+        other.Save()
+        otherOutlet.Save()
+        otherSection.Save()
+        Dim here As Booking = Book(day, New TimeSpan(19, 0, 0), "Booked")
+        Dim there As Booking = Book(day, New TimeSpan(19, 0, 0), "Booked", otherSection)
+        OneDay(ex, day)
+        SetEdit("LocationChanged", section)
+        Assert.Equal(New Booking() {here}, Rows(ex).ToArray)
+        SetEdit("LocationChanged", otherOutlet)
+        Assert.Equal(New Booking() {there}, Rows(ex).ToArray)
+        SetEdit("LocationChanged", section.ParentOutlet.ParentLocation)
+        Assert.Equal(New Booking() {here}, Rows(ex).ToArray)
+        SetEdit("LocationChanged", other)
+        Assert.Equal(New Booking() {there}, Rows(ex).ToArray)
+        SetEdit("LocationChanged", section.ParentOutlet)
+        there.Delete()
+        otherSection.Delete()
+        otherOutlet.Delete()
+        other.Delete()
+    End Sub
+
+    <Fact()> Public Sub BookingTypeButtonsHideAndShowAStatus()
+        Dim ex As BookingExplorer = Explorer()
+        Dim day As New Date(2031, 3, 24)
+        Dim booked As Booking = Book(day, New TimeSpan(19, 0, 0), "Booked")
+        Dim cancelled As Booking = Book(day, New TimeSpan(20, 0, 0), "Cancelled")
+        Assert.Equal(New Booking() {booked, cancelled}, OneDay(ex, day).ToArray)
+        Command(Status("Cancelled").Oid)
+        Assert.Equal(New Booking() {booked}, Rows(ex).ToArray)
+        Command(Status("Cancelled").Oid)
+        Assert.Equal(New Booking() {booked, cancelled}, Rows(ex).ToArray)
+    End Sub
+
+    <Fact()> Public Sub NewBookingIsStoredAndListed()
+        Dim ex As BookingExplorer = Explorer()
+        Dim day As New Date(2031, 4, 7)
+        OneDay(ex, day)
+        WhenShown(Function(f) TypeOf f Is BookingDialog, Sub(f)
+                                                              Dim dlg As BookingDialog = CType(f, BookingDialog)
+                                                              PickGuest(dlg, guest)
+                                                              PickSection(dlg, section)
+                                                              dlg.DateEdit1.DateTime = day
+                                                              PickTime(dlg, New TimeSpan(19, 0, 0))
+                                                              TableNode(dlg, "10").CheckedState = CheckState.Checked
+                                                              dlg.spinGuests.Value = 4
+                                                              dlg.txtNote.Text = "Window table"
+                                                              dlg.cmbStatus.SelectedItem = Status("Confirmed")
+                                                              dlg.txtUserField1.Text = "Birthday"
+                                                              Tool(dlg, "Save")
+                                                          End Sub)
+        Command("BookingNew")
+        Dim b As Booking = Assert.Single(Rows(ex))
+        Assert.Same(guest, b.Guest)
+        Dim s As Booking = Stored(b)
+        Assert.Equal(New Object() {day.AddHours(19), 4, "Window table", "Confirmed", "10", "Birthday", section.Oid, Environment.UserName}, _
+            New Object() {s.Time, s.Size, s.Note, s.Status.Description, s.TableString, s.UserField1, s.Section.Oid, s.TakenBy})
+    End Sub
+
+    <Fact()> Public Sub DoubleClickEditsTheBooking()
+        Dim ex As BookingExplorer = Explorer()
+        Dim day As New Date(2031, 4, 14)
+        Dim b As Booking = Book(day, New TimeSpan(19, 0, 0), "Booked", Nothing, "11")
+        OneDay(ex, day)
+        Dim shown As String = Nothing
+        WhenShown(Function(f) TypeOf f Is BookingDialog, Sub(f)
+                                                              Dim dlg As BookingDialog = CType(f, BookingDialog)
+                                                              shown = String.Join("|", dlg.popupGuests.Text, dlg.popupLocation.Text, dlg.cmbTime.Text, dlg.cmbTables.Text, dlg.cmbStatus.Text)
+                                                              dlg.cmbStatus.SelectedItem = Status("Arrived")
+                                                              Tool(dlg, "Save")
+                                                          End Sub)
+        DoubleClickRow(ex, b)
+        Assert.Equal("Booker, Ada|Dining Room|" & CDate("19:00").ToShortTimeString & "|11|Booked", shown)
+        Assert.Equal("Arrived", Stored(b).Status.Description)
+        Assert.Equal(New Booking() {b}, Rows(ex).ToArray)
+    End Sub
+
+    <Fact()> Public Sub DeleteBookingRemovesItFromTheListAndTheDatabase()
+        Dim ex As BookingExplorer = Explorer()
+        Dim day As New Date(2031, 4, 21)
+        Dim b As Booking = Book(day, New TimeSpan(19, 0, 0), "Booked")
+        OneDay(ex, day)
+        Dim caption As Func(Of String) = Nothing
+        WhenShown(Function(f) TypeOf f Is BookingDialog, Sub(f)
+                                                              caption = Answer("OK")
+                                                              Tool(f, "DeleteBooking")
+                                                          End Sub)
+        DoubleClickRow(ex, b)
+        Assert.Equal("Confirm Booking Delete", caption())
+        Assert.Empty(Rows(ex))
+        Assert.True(Stored(b).IsDeleted)
+    End Sub
+
+    <Fact()> Public Sub HoldIsStoredWithoutGuestOrStatus()
+        Dim day As New Date(2031, 4, 28)
+        Dim dlg As New BookingDialog
+        dlg.Show()
+        PickGuest(dlg, guest)
+        Tool(dlg, "Hold")
+        PickSection(dlg, section)
+        dlg.DateEdit1.DateTime = day
+        PickTime(dlg, New TimeSpan(12, 0, 0))
+        TableNode(dlg, "12").CheckedState = CheckState.Checked
+        Tool(dlg, "Save")
+        Dim s As Booking = Stored(dlg.Booking)
+        dlg.Close()
+        Assert.Equal(Booking.BookingType.Hold, s.Type)
+        Assert.Null(s.Guest)
+        Assert.Null(s.Status)
+        Assert.Equal("12", s.TableString)
+    End Sub
+
+    <Fact()> Public Sub PrintShowsTheDailyReportOfTheListedBookings()
+        Dim ex As BookingExplorer = Explorer()
+        Dim day As New Date(2031, 5, 5)
+        Book(day, New TimeSpan(19, 0, 0), "Booked", Nothing, "10")
+        OneDay(ex, day)
+        Dim report As BookingReport = Nothing
+        Dim pages As Integer
+        WhenShown(Function(f) TypeOf f Is ReportViewer, Sub(f)
+                                                             report = CType(CType(f, ReportViewer).Report, BookingReport)
+                                                             pages = report.Document.Pages.Count
+                                                             f.Close()
+                                                         End Sub)
+        Command("GuestPrint")
+        Assert.Equal(1, pages)
+        Dim row As DataRowView = CType(report.DataSource, DataView)(0)
+        Assert.Equal(New Object() {"Booker, Ada", "Dining Room", "Booked", "10", "2"}, _
+            New Object() {row("Name"), row("Section"), row("Status"), row("Tables"), row("Covers")})
+    End Sub
+
+    <Fact()> Public Sub RuntimeColumnCustomizationOpensTheColumnChooser()
+        Dim ex As BookingExplorer = Explorer()
+        Dim caption As String = DevExpress.XtraGrid.Localization.GridLocalizer.Active.GetLocalizedString(DevExpress.XtraGrid.Localization.GridStringId.MenuColumnColumnCustomization)
+        ex.GridView1.InvokeMenuItemClick(New DevExpress.XtraGrid.Views.Grid.GridMenuItemClickEventArgs(ex.colTime, Nothing, Nothing, DevExpress.Data.SummaryItemType.None, "", DevExpress.XtraGrid.Views.Grid.GridMenuType.Column, New MenuItem(caption)))
+        Assert.True(ex.GridView1.CustomizationForm.Visible)
+        Assert.Equal("Column Customization", ex.GridView1.CustomizationForm.Text)
+        ex.GridView1.CustomizationForm.Close()
+    End Sub
+
+    <Fact()> Public Sub TimeFilterBecomesAnExactTime()
+        Dim ex As BookingExplorer = Explorer()
+        Dim seven As Booking = Book(Date.Today, New TimeSpan(19, 0, 0), "Booked")
+        Dim eight As Booking = Book(Date.Today, New TimeSpan(20, 0, 0), "Booked")
+        OneDay(ex, Date.Today)
+        ex.colTime.FilterInfo = New DevExpress.XtraGrid.Columns.ColumnFilterInfo(DevExpress.XtraGrid.Columns.ColumnFilterType.Value, seven.Time, "[Time] = #" & seven.Time.ToString("MM/dd/yyyy HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "#", "")
+        Dim rewritten As String = ex.colTime.FilterInfo.FilterString
+        Dim listed As List(Of Booking) = Rows(ex)
+        ex.colTime.ClearFilter()
+        Assert.Equal("[Time] = #" & seven.Time.ToLongTimeString & "#", rewritten)
+        Assert.Contains(seven, listed)
+        Assert.DoesNotContain(eight, listed)
+        seven.Delete()
+        eight.Delete()
+    End Sub
+
+#End Region
+
+End Class
