@@ -344,6 +344,7 @@ namespace DevExpress.XtraBars {
 			EditPanel panel = new EditPanel();
 			panel.LinkWidth = width;
 			ToolStripControlHost host = new ToolStripControlHost(panel);
+			GC.SuppressFinalize(host);
 			host.AutoSize = false;
 			host.Overflow = ToolStripItemOverflow.Never;
 			return host;

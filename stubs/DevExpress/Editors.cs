@@ -338,6 +338,9 @@ namespace DevExpress.XtraEditors {
 				dropDown.Padding = Padding.Empty;
 				dropDown.Font = Font;
 				ToolStripControlHost host = new ToolStripControlHost(c);
+				// Mono's host finalizer disposes the hosted control off the UI thread, which ends the process.
+				GC.SuppressFinalize(host);
+				c.Location = Point.Empty;
 				host.Margin = Padding.Empty;
 				host.Padding = Padding.Empty;
 				host.AutoSize = false;
