@@ -168,6 +168,11 @@ namespace DevExpress.XtraEditors {
 		protected override RepositoryItem CreateRepositoryItem() {
 			return new RepositoryItemMemoEdit();
 		}
+		/// <summary>Lines end in "\r\n", as on Windows; Mono's text box ends typed lines in "\n".</summary>
+		public override string Text {
+			get { return base.Text.Replace("\r\n", "\n").Replace("\n", "\r\n"); }
+			set { base.Text = value; }
+		}
 		public new RepositoryItemMemoEdit Properties {
 			get { return (RepositoryItemMemoEdit)PropertiesCore; }
 		}
