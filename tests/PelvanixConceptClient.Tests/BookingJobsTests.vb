@@ -239,6 +239,7 @@ Public Class BookingJobsTests
     <Fact()> Public Sub MultiDayViewListsTheRange()
         Dim ex As BookingExplorer = Explorer()
         Dim day As New Date(2031, 3, 10)
+        Book(day.AddDays(-1), New TimeSpan(19, 0, 0), "Booked")
         Dim first As Booking = Book(day, New TimeSpan(19, 0, 0), "Booked")
         Dim last As Booking = Book(day.AddDays(2), New TimeSpan(19, 0, 0), "Booked")
         Book(day.AddDays(3), New TimeSpan(19, 0, 0), "Booked")
@@ -384,6 +385,7 @@ Public Class BookingJobsTests
                                                          End Sub)
         Command("GuestPrint")
         Assert.Equal(1, pages)
+        Assert.False(report.Sections("GroupHeader1").Visible)
         Dim row As DataRowView = CType(report.DataSource, DataView)(0)
         Assert.Equal(New Object() {"Booker, Ada", "Dining Room", "Booked", "10", "2"}, _
             New Object() {row("Name"), row("Section"), row("Status"), row("Tables"), row("Covers")})
@@ -412,6 +414,106 @@ Public Class BookingJobsTests
         Assert.DoesNotContain(eight, listed)
         seven.Delete()
         eight.Delete()
+    End Sub
+
+    <Fact()> Public Sub NewGuestFromTheBookingTakesTheSearchText()
+        Dim dlg As New BookingDialog
+        dlg.Show()
+        dlg.cmbGuestSearchIn.SelectedItem = "Member #"
+        dlg.txtGuestSearch.Text = "M4711"
+        Dim number As String = Nothing
+        WhenShown(Function(f) TypeOf f Is Guests.Forms.Profile, Sub(f)
+                                                                     number = CType(f, Guests.Forms.Profile).txtMemberNumber.Text
+                                                                     f.DialogResult = DialogResult.Cancel
+                                                                 End Sub)
+        Tool(dlg, "NewGuest")
+        dlg.Close()
+        Rethrow()
+        Assert.Equal("M4711", number)
+    End Sub
+
+#End Region
+
+#Region " Rules "
+
+    ''' <summary>
+    ''' A booking at 19:00 for 90 minutes on table 10: the tree of a new booking shows the table as
+    ''' booked when its window (time plus duration) reaches 19:00, until 20:30, and free otherwise.
+    ''' </summary>
+    <Fact()> Public Sub TableStatesFollowTheTimeAndDuration()
+        Dim day As New Date(2031, 5, 12)
+        Book(day, New TimeSpan(19, 0, 0), "Booked", Nothing, "10")
+        Dim dlg As New BookingDialog
+        dlg.Show()
+        PickSection(dlg, section)
+        dlg.DateEdit1.DateTime = day
+        dlg.spinTurnTime.Value = 60
+        Dim states As New List(Of String)
+        For Each time As TimeSpan In New TimeSpan() {New TimeSpan(17, 0, 0), New TimeSpan(18, 0, 0), New TimeSpan(19, 30, 0)}
+            PickTime(dlg, time)
+            Dim ten As Infragistics.Win.UltraWinTree.UltraTreeNode = TableNode(dlg, "10")
+            states.Add(ten.Override.NodeStyle.ToString & " " & ten.Text.Substring(0, ten.Text.IndexOf(")") + 1))
+        Next
+        Dim eleven As Infragistics.Win.UltraWinTree.UltraTreeNode = TableNode(dlg, "11")
+        dlg.Close()
+        Assert.Equal(New String() {"CheckBox 10 (4-Top)", "Standard 10 (4-Top - Booked at " & CDate("19:00").ToShortTimeString & ")", _
+            "Standard 10 (4-Top - Booked until " & CDate("20:30").ToShortTimeString & ")"}, states.ToArray)
+        Assert.Equal(Infragistics.Win.UltraWinTree.NodeStyle.CheckBox, eleven.Override.NodeStyle)
+    End Sub
+
+    ''' <summary>
+    ''' Save and Close stops at the first missing field, with a message, and stores nothing: the
+    ''' checks run in the order guest, section, date, time.
+    ''' </summary>
+    <Theory()> <InlineData("guest")> <InlineData("section")> <InlineData("date")> <InlineData("time")>
+    Public Sub SaveStopsAtAMissingField(ByVal missing As String)
+        Dim dlg As New BookingDialog
+        dlg.Show()
+        If missing <> "guest" Then PickGuest(dlg, guest)
+        If missing <> "section" Then PickSection(dlg, section)
+        dlg.DateEdit1.DateTime = New Date(2031, 5, 19)
+        If missing <> "time" Then PickTime(dlg, New TimeSpan(19, 0, 0))
+        If missing = "date" Then dlg.DateEdit1.EditValue = Nothing
+        Dim caption As Func(Of String) = Answer("OK")
+        Tool(dlg, "Save")
+        Dim b As Booking = dlg.Booking
+        Dim result As DialogResult = dlg.DialogResult
+        dlg.Close()
+        Rethrow()
+        Assert.Equal("Pelvanix Concept", caption())
+        Assert.NotEqual(DialogResult.OK, result)
+        Assert.True(b.Session.IsNewObject(b))
+        Dim reached As New List(Of String)
+        If b.Guest IsNot Nothing Then reached.Add("guest")
+        If b.Section IsNot Nothing Then reached.Add("section")
+        If b.Date <> Date.MinValue Then reached.Add("date")
+        Dim order As New List(Of String)(New String() {"guest", "section", "date", "time"})
+        Assert.Equal(order.GetRange(0, order.IndexOf(missing)).ToArray, reached.ToArray)
+    End Sub
+
+    <Fact()> Public Sub PrintInTheMultiDayViewGroupsByDate()
+        Dim ex As BookingExplorer = Explorer()
+        Dim day As New Date(2031, 5, 26)
+        Dim second As Booking = Book(day.AddDays(1), New TimeSpan(18, 0, 0), "Booked")
+        Dim late As Booking = Book(day, New TimeSpan(20, 0, 0), "Booked")
+        Dim early As Booking = Book(day, New TimeSpan(18, 0, 0), "Booked")
+        OneDay(ex, day)
+        Command("BookingMultiDayView")
+        SetEdit("BookingDate2", day.AddDays(1))
+        Dim report As BookingReport = Nothing
+        WhenShown(Function(f) TypeOf f Is ReportViewer, Sub(f)
+                                                             report = CType(CType(f, ReportViewer).Report, BookingReport)
+                                                             f.Close()
+                                                         End Sub)
+        Command("GuestPrint")
+        Command("BookingSingleDayView")
+        Dim times As New List(Of Date)
+        For Each row As DataRowView In CType(report.DataSource, DataView)
+            times.Add(CDate(row("Time")))
+        Next
+        Assert.Equal(New Date() {early.Time, late.Time, second.Time}, times.ToArray)
+        Assert.True(report.Sections("GroupHeader1").Visible)
+        Assert.Equal("Date", CType(report.Sections("GroupHeader1"), DataDynamics.ActiveReports.GroupHeader).DataField)
     End Sub
 
 #End Region
