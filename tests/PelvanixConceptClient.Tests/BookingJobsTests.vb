@@ -491,6 +491,33 @@ Public Class BookingJobsTests
         Assert.Equal(order.GetRange(0, order.IndexOf(missing)).ToArray, reached.ToArray)
     End Sub
 
+    ''' <summary>
+    ''' A closing holiday of the section: the dialog lists no times and shows the closed notice.
+    ''' </summary>
+    <Fact()> Public Sub HolidayClosesTheSectionsDay()
+        Dim day As New Date(2031, 6, 2)
+        Dim holiday As New HolidaySchedule
+        holiday.Name = "Closed for repairs"
+        holiday.Date = day
+        holiday.IsOpen = False
+        section.HolidaySchedule.Add(holiday)
+        holiday.Save()
+        Dim dlg As New BookingDialog
+        dlg.Show()
+        PickSection(dlg, section)
+        dlg.DateEdit1.DateTime = day.AddDays(1)
+        Dim open As Integer = dlg.cmbTime.Properties.Items.Count
+        dlg.DateEdit1.DateTime = day
+        Dim times As Integer = dlg.cmbTime.Properties.Items.Count
+        Dim notice As String = dlg.lblInfo.Text
+        dlg.Close()
+        section.HolidaySchedule.Remove(holiday)
+        holiday.Delete()
+        Assert.Equal(49, open)
+        Assert.Equal(0, times)
+        Assert.Equal("The section 'Dining Room' is closed on " & day.ToLongDateString & ".", notice)
+    End Sub
+
     <Fact()> Public Sub PrintInTheMultiDayViewGroupsByDate()
         Dim ex As BookingExplorer = Explorer()
         Dim day As New Date(2031, 5, 26)
