@@ -262,16 +262,7 @@ Namespace Objects.Mapping
             End If
 
             'schedules
-            For Each n As Xml.XmlNode In sectionNode.SelectNodes("RegularSchedule/Schedule")
-                Dim rs As New RegularSchedule()
-                rs.FromXml(n.OuterXml)
-                Me.RegularSchedule.Add(rs)
-            Next
-            For Each n As Xml.XmlNode In sectionNode.SelectNodes("HolidaySchedule/Schedule")
-                Dim hs As New HolidaySchedule()
-                hs.FromXml(n.OuterXml)
-                Me.HolidaySchedule.Add(hs)
-            Next
+            ScheduleXml.Read(sectionNode, Me.RegularSchedule, Me.HolidaySchedule)
         End Sub
 #End Region
 
@@ -431,16 +422,7 @@ Namespace Objects.Mapping
             If node IsNot Nothing Then Me.Name = node.InnerText
 
             'schedules
-            For Each n As Xml.XmlNode In outletNode.SelectNodes("RegularSchedule/Schedule")
-                Dim rs As New RegularSchedule()
-                rs.FromXml(n.OuterXml)
-                Me.RegularSchedule.Add(rs)
-            Next
-            For Each n As Xml.XmlNode In outletNode.SelectNodes("HolidaySchedule/Schedule")
-                Dim hs As New HolidaySchedule()
-                hs.FromXml(n.OuterXml)
-                Me.HolidaySchedule.Add(hs)
-            Next
+            ScheduleXml.Read(outletNode, Me.RegularSchedule, Me.HolidaySchedule)
 
             'sections
             node = outletNode.SelectSingleNode("Sections")

@@ -272,4 +272,24 @@ Namespace Objects.Mapping
 
     End Class
 
+    ''' <summary>
+    ''' Reads back the weekly and holiday schedules that an outlet's or a section's ToXml writes.
+    ''' </summary>
+    Friend Module ScheduleXml
+
+        Friend Sub Read(ByVal owner As XmlNode, ByVal regular As XPCollection, ByVal holiday As XPCollection)
+            For Each n As XmlNode In owner.SelectNodes("RegularSchedule/Schedule")
+                Dim rs As New RegularSchedule()
+                rs.FromXml(n.OuterXml)
+                regular.Add(rs)
+            Next
+            For Each n As XmlNode In owner.SelectNodes("HolidaySchedule/Schedule")
+                Dim hs As New HolidaySchedule()
+                hs.FromXml(n.OuterXml)
+                holiday.Add(hs)
+            Next
+        End Sub
+
+    End Module
+
 End Namespace
