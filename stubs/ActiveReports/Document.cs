@@ -98,6 +98,7 @@ namespace DataDynamics.ActiveReports.Document {
 	}
 
 	public class Document {
+		const int PrintDpi = 200;
 		readonly PagesCollection pages;
 		PrintDocument printDocument;
 		internal Document(List<Page> pages) {
@@ -118,7 +119,14 @@ namespace DataDynamics.ActiveReports.Document {
 				printDocument.PrintPage += (sender, e) => {
 					if(next < pages.Count) {
 						Page page = pages[next++];
-						page.Draw(e.Graphics, new RectangleF(0, 0, page.Width * 100, page.Height * 100));
+						// Drawn into an image that is printed: Mono's printing places text drawn into a rectangle
+						// elsewhere than the lines and images around it, or leaves it out.
+						using(Bitmap image = new Bitmap((int)(page.Width * PrintDpi), (int)(page.Height * PrintDpi))) {
+							image.SetResolution(PrintDpi, PrintDpi);
+							using(Graphics g = Graphics.FromImage(image))
+								page.Draw(g, new RectangleF(0, 0, image.Width, image.Height));
+							e.Graphics.DrawImage(image, new RectangleF(0, 0, page.Width * 100, page.Height * 100));
+						}
 					}
 					e.HasMorePages = next < pages.Count;
 				};
