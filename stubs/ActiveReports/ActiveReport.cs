@@ -5,8 +5,6 @@ using System;
 using System.Collections;
 using System.Collections.Generic;
 using System.ComponentModel;
-using System.Drawing;
-using System.Globalization;
 using System.IO;
 using DataDynamics.ActiveReports.Document;
 
@@ -15,7 +13,7 @@ namespace DataDynamics.ActiveReports {
 		public ReportException(string message) : base(message) {
 		}
 	}
-	public enum SummaryType { None, Sum, Count, PageNumber, PageCount }
+	public enum SummaryType { None, Sum, PageNumber, PageCount }
 
 	/// <summary>
 	/// A control of a section. Positions and sizes are in inches from the section's top left corner.
@@ -26,7 +24,6 @@ namespace DataDynamics.ActiveReports {
 		public float Top { get; set; }
 		public float Width { get; set; }
 		public float Height { get; set; }
-		public bool Visible { get; set; } = true;
 		internal string Style { get; set; }
 	}
 	public class Label : ARControl {
@@ -36,7 +33,6 @@ namespace DataDynamics.ActiveReports {
 		public string Text { get; set; }
 		public string DataField { get; set; }
 		public string OutputFormat { get; set; }
-		public bool CanGrow { get; set; } = true;
 		public SummaryType SummaryType { get; set; }
 		public string SummaryGroup { get; set; }
 	}
@@ -48,7 +44,6 @@ namespace DataDynamics.ActiveReports {
 		public float LineWeight { get; set; } = 1;
 	}
 	public class Picture : ARControl {
-		public Image Image { get; set; }
 	}
 	public class ControlCollection : IEnumerable {
 		readonly List<ARControl> list = new List<ARControl>();
@@ -67,7 +62,6 @@ namespace DataDynamics.ActiveReports {
 		public string Name { get; set; }
 		public float Height { get; set; }
 		public bool Visible { get; set; } = true;
-		public bool CanGrow { get; set; } = true;
 		public ControlCollection Controls { get { return controls; } }
 	}
 	public class PageHeader : Section {

@@ -25,9 +25,8 @@ namespace DataDynamics.ActiveReports.Document {
 		}
 		public override void Draw(Graphics g) {
 			using(Font font = style.CreateFont())
-			using(Brush brush = new SolidBrush(style.Color))
 			using(StringFormat format = new StringFormat { Alignment = style.Alignment })
-				g.DrawString(Text, font, brush, bounds, format);
+				g.DrawString(Text, font, Brushes.Black, bounds, format);
 		}
 	}
 	internal class LineItem : PageItem {
@@ -41,17 +40,6 @@ namespace DataDynamics.ActiveReports.Document {
 		public override void Draw(Graphics g) {
 			using(Pen pen = new Pen(Color.Black, width))
 				g.DrawLine(pen, from, to);
-		}
-	}
-	internal class ImageItem : PageItem {
-		readonly RectangleF bounds;
-		readonly Image image;
-		public ImageItem(RectangleF bounds, Image image) {
-			this.bounds = bounds;
-			this.image = image;
-		}
-		public override void Draw(Graphics g) {
-			g.DrawImage(image, bounds);
 		}
 	}
 

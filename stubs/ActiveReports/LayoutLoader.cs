@@ -5,38 +5,33 @@
 //
 //   <ActiveReportsLayout>                                  root element (any other root is refused)
 //     <PageSettings LeftMargin="1440" RightMargin="1440" TopMargin="1440" BottomMargin="1440"
-//                   PaperWidth="12240" PaperHeight="15840" Orientation="Portrait|Landscape" />
-//                                                          optional; these are the defaults (Letter, 1 inch margins);
-//                                                          Landscape swaps PaperWidth and PaperHeight
+//                   PaperWidth="12240" PaperHeight="15840" />
+//                                                          optional; these are the defaults (Letter, 1 inch margins)
 //     <Sections>
 //       <Section Type="PageHeader|GroupHeader|Detail|GroupFooter|PageFooter" Name="GroupHeader1" Height="360"
-//                DataField="Date" Visible="True" CanGrow="True">
+//                DataField="Date">
 //                                                          Sections are kept in document order (Sections.Item(name) and
 //                                                          by position). DataField: GroupHeader only, the column whose
 //                                                          change starts a new group (none: one group over all rows).
 //                                                          Group headers nest in document order (outermost first);
 //                                                          group footers pair with them mirrored: the last footer
-//                                                          closes the first header. CanGrow lets the section grow
-//                                                          to fit text boxes whose text needs more height.
+//                                                          closes the first header. A section grows to fit text
+//                                                          boxes whose text needs more height.
 //         <Control Type="AR.Label|AR.Field|AR.Line|AR.Image" Name="Label1" Left="0" Top="0" Width="1440" Height="288"
-//                  Visible="True" Style="font-family: Arial; font-size: 10pt; font-weight: bold; font-style: italic;
-//                  text-align: left|center|right; color: #000080" />
+//                  Style="font-family: Arial; font-size: 10pt; font-weight: bold; text-align: left|center|right" />
 //                                                          Controls are kept in document order (Controls.Item(i)).
 //                                                          Types: AR.Label (Label), AR.Field (TextBox), AR.Line (Line),
-//                                                          AR.Image (Picture); the names without "AR." also work.
-//           Label:   Caption="text" (or Text=)
-//           TextBox: Text="text shown when unbound" (or Caption=), DataField="column", OutputFormat=".NET format,
-//                    e.g. h:mm tt", CanGrow="True" (default), SummaryType="None|Sum|Count|PageNumber|PageCount",
-//                    SummaryGroup="GroupHeader1" (Sum/Count restart when that group starts; none: over the report)
+//                                                          AR.Image (Picture, a place without an image).
+//           Label:   Caption="text"
+//           TextBox: Text="text shown when unbound", DataField="column", OutputFormat=".NET format, e.g. h:mm tt",
+//                    SummaryType="None|Sum|PageNumber|PageCount", SummaryGroup="GroupHeader1" (Sum restarts when
+//                    that group starts; none: over the report)
 //           Line:    X1 Y1 X2 Y2 (within the section), LineWeight="1" (points); Left/Top/Width/Height not needed
-//           Picture: the image file's bytes (PNG, JPEG, BMP, GIF) as base64 text inside the element; stretched to
-//                    Left/Top/Width/Height; without text nothing is drawn
-//         </Control>
 //       </Section>
 //     </Sections>
 //   </ActiveReportsLayout>
 //
-// Other elements and attributes (style sheets, scripts, colours of sections) are ignored.
+// Other elements and attributes are ignored.
 using System;
 using System.Globalization;
 using System.IO;
@@ -59,11 +54,6 @@ namespace DataDynamics.ActiveReports {
 			report.BottomMargin = Length(page, "BottomMargin", 1440);
 			report.PaperWidth = Length(page, "PaperWidth", 12240);
 			report.PaperHeight = Length(page, "PaperHeight", 15840);
-			if(page != null && page.GetAttribute("Orientation") == "Landscape") {
-				float width = report.PaperWidth;
-				report.PaperWidth = report.PaperHeight;
-				report.PaperHeight = width;
-			}
 			XmlElement sections = root["Sections"];
 			if(sections == null)
 				return;
@@ -71,8 +61,6 @@ namespace DataDynamics.ActiveReports {
 				Section section = NewSection(node.GetAttribute("Type"));
 				section.Name = node.GetAttribute("Name");
 				section.Height = Length(node, "Height", 0);
-				section.Visible = Flag(node, "Visible", true);
-				section.CanGrow = Flag(node, "CanGrow", true);
 				if(section is GroupHeader)
 					((GroupHeader)section).DataField = node.GetAttribute("DataField");
 				foreach(XmlElement control in node.GetElementsByTagName("Control"))
@@ -92,33 +80,24 @@ namespace DataDynamics.ActiveReports {
 		}
 		static ARControl NewControl(XmlElement node) {
 			string type = node.GetAttribute("Type");
-			if(type.StartsWith("AR.", StringComparison.Ordinal))
-				type = type.Substring(3);
-			string text = node.HasAttribute("Caption") ? node.GetAttribute("Caption") : node.GetAttribute("Text");
 			ARControl control;
 			switch(type) {
-				case "Label":
-					control = new Label { Text = text };
+				case "AR.Label":
+					control = new Label { Text = node.GetAttribute("Caption") };
 					break;
-				case "Field":
-				case "TextBox":
-					TextBox textBox = new TextBox { Text = text, DataField = node.GetAttribute("DataField"),
-						OutputFormat = node.GetAttribute("OutputFormat"), CanGrow = Flag(node, "CanGrow", true),
-						SummaryGroup = node.GetAttribute("SummaryGroup") };
+				case "AR.Field":
+					TextBox textBox = new TextBox { Text = node.GetAttribute("Text"), DataField = node.GetAttribute("DataField"),
+						OutputFormat = node.GetAttribute("OutputFormat"), SummaryGroup = node.GetAttribute("SummaryGroup") };
 					if(node.HasAttribute("SummaryType"))
 						textBox.SummaryType = (SummaryType)Enum.Parse(typeof(SummaryType), node.GetAttribute("SummaryType"));
 					control = textBox;
 					break;
-				case "Line":
+				case "AR.Line":
 					control = new Line { X1 = Length(node, "X1", 0), Y1 = Length(node, "Y1", 0), X2 = Length(node, "X2", 0),
 						Y2 = Length(node, "Y2", 0), LineWeight = Number(node, "LineWeight", 1) };
 					break;
-				case "Image":
-				case "Picture":
-					Picture picture = new Picture();
-					if(node.InnerText.Trim().Length > 0)
-						picture.Image = System.Drawing.Image.FromStream(new MemoryStream(Convert.FromBase64String(node.InnerText.Trim())));
-					control = picture;
+				case "AR.Image":
+					control = new Picture();
 					break;
 				default:
 					throw new ReportException("Unknown control type '" + type + "' in the layout.");
@@ -128,7 +107,6 @@ namespace DataDynamics.ActiveReports {
 			control.Top = Length(node, "Top", 0);
 			control.Width = Length(node, "Width", 0);
 			control.Height = Length(node, "Height", 0);
-			control.Visible = Flag(node, "Visible", true);
 			control.Style = node.GetAttribute("Style");
 			return control;
 		}
@@ -138,10 +116,6 @@ namespace DataDynamics.ActiveReports {
 		// Inches from twips.
 		static float Length(XmlElement node, string name, float unset) {
 			return Number(node, name, unset) / Twips;
-		}
-		static bool Flag(XmlElement node, string name, bool unset) {
-			string value = node.GetAttribute(name);
-			return value.Length == 0 ? unset : value == "1" || String.Equals(value, "True", StringComparison.OrdinalIgnoreCase);
 		}
 	}
 }

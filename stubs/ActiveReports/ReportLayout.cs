@@ -28,7 +28,7 @@ namespace DataDynamics.ActiveReports {
 			foreach(Section section in report.Sections)
 				foreach(ARControl control in section.Controls) {
 					TextBox textBox = control as TextBox;
-					if(textBox != null && (textBox.SummaryType == SummaryType.Sum || textBox.SummaryType == SummaryType.Count))
+					if(textBox != null && textBox.SummaryType == SummaryType.Sum)
 						summaries[textBox] = 0;
 				}
 		}
@@ -59,7 +59,7 @@ namespace DataDynamics.ActiveReports {
 				foreach(TextBox textBox in new List<TextBox>(summaries.Keys)) {
 					object value = Value(row, textBox.DataField);
 					if(value != null && value != DBNull.Value)
-						summaries[textBox] += textBox.SummaryType == SummaryType.Count ? 1 : Convert.ToDouble(value, CultureInfo.CurrentCulture);
+						summaries[textBox] += Convert.ToDouble(value, CultureInfo.CurrentCulture);
 				}
 				if(detail != null)
 					Emit(detail, row);
@@ -103,12 +103,11 @@ namespace DataDynamics.ActiveReports {
 		}
 		float Measure(Section section, object row) {
 			float height = section.Height * 100;
-			if(section.CanGrow)
-				foreach(ARControl control in section.Controls) {
-					TextBox textBox = control as TextBox;
-					if(textBox != null && textBox.Visible && textBox.CanGrow)
-						height = Math.Max(height, textBox.Top * 100 + TextHeight(textBox, Text(textBox, row)));
-				}
+			foreach(ARControl control in section.Controls) {
+				TextBox textBox = control as TextBox;
+				if(textBox != null)
+					height = Math.Max(height, textBox.Top * 100 + TextHeight(textBox, Text(textBox, row)));
+			}
 			return height;
 		}
 		float TextHeight(ARControl control, string text) {
@@ -121,18 +120,14 @@ namespace DataDynamics.ActiveReports {
 		float Render(Section section, object row, float top) {
 			float height = Measure(section, row), left = report.LeftMargin * 100;
 			foreach(ARControl control in section.Controls) {
-				if(!control.Visible)
-					continue;
 				RectangleF bounds = new RectangleF(left + control.Left * 100, top + control.Top * 100, control.Width * 100, control.Height * 100);
 				TextBox textBox = control as TextBox;
 				Line line = control as Line;
-				Picture picture = control as Picture;
 				if(control is Label)
 					page.Items.Add(new TextItem(bounds, ((Label)control).Text, TextStyle.Parse(control.Style)));
 				else if(textBox != null) {
 					string text = Text(textBox, row);
-					if(textBox.CanGrow)
-						bounds.Height = Math.Max(bounds.Height, TextHeight(textBox, text));
+					bounds.Height = Math.Max(bounds.Height, TextHeight(textBox, text));
 					TextItem item = new TextItem(bounds, text, TextStyle.Parse(control.Style));
 					page.Items.Add(item);
 					if(textBox.SummaryType == SummaryType.PageCount)
@@ -140,8 +135,6 @@ namespace DataDynamics.ActiveReports {
 				} else if(line != null)
 					page.Items.Add(new LineItem(new PointF(left + line.X1 * 100, top + line.Y1 * 100),
 						new PointF(left + line.X2 * 100, top + line.Y2 * 100), line.LineWeight * 100 / 72));
-				else if(picture != null && picture.Image != null)
-					page.Items.Add(new ImageItem(bounds, picture.Image));
 			}
 			return height;
 		}
@@ -152,7 +145,6 @@ namespace DataDynamics.ActiveReports {
 				case SummaryType.PageCount:
 					return String.Empty;
 				case SummaryType.Sum:
-				case SummaryType.Count:
 					return Format(summaries[textBox], textBox.OutputFormat);
 			}
 			return String.IsNullOrEmpty(textBox.DataField) ? textBox.Text ?? String.Empty : Format(Value(row, textBox.DataField), textBox.OutputFormat);
@@ -177,14 +169,13 @@ namespace DataDynamics.ActiveReports {
 	}
 
 	/// <summary>
-	/// A control's Style: font-family, font-size (pt), font-weight, font-style, text-align and color.
+	/// A control's Style: font-family, font-size (pt), font-weight and text-align.
 	/// </summary>
 	internal class TextStyle {
 		public string Family = "Arial";
 		public float Size = 10;
 		public FontStyle FontStyle = FontStyle.Regular;
 		public StringAlignment Alignment = StringAlignment.Near;
-		public Color Color = Color.Black;
 		public static TextStyle Parse(string style) {
 			TextStyle result = new TextStyle();
 			foreach(string declaration in (style ?? String.Empty).Split(';')) {
@@ -203,15 +194,8 @@ namespace DataDynamics.ActiveReports {
 						if(value == "bold")
 							result.FontStyle |= FontStyle.Bold;
 						break;
-					case "font-style":
-						if(value == "italic")
-							result.FontStyle |= FontStyle.Italic;
-						break;
 					case "text-align":
 						result.Alignment = value == "center" ? StringAlignment.Center : value == "right" ? StringAlignment.Far : StringAlignment.Near;
-						break;
-					case "color":
-						result.Color = ColorTranslator.FromHtml(value);
 						break;
 				}
 			}

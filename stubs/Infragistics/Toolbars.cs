@@ -11,10 +11,10 @@ using System.Drawing;
 using System.Windows.Forms;
 
 namespace Infragistics.Win.UltraWinToolbars {
-	public enum DockedPosition { Left, Right, Top, Bottom, Floating }
-	public enum ToolbarStyle { Default, Office2000, OfficeXP, Office2003, VisualStudio2005 }
-	public enum GrabHandleStyle { Default, None, Standard, Office2000, Hidden }
-	public enum ToolDisplayStyle { Default, DefaultForToolType, ImageOnlyOnToolbars, ImageAndText, TextOnlyAlways, TextOnlyInMenus }
+	public enum DockedPosition { Left, Right, Top, Bottom }
+	public enum ToolbarStyle { Default, Office2003 }
+	public enum GrabHandleStyle { Default, Hidden }
+	public enum ToolDisplayStyle { Default, ImageOnlyOnToolbars, ImageAndText, TextOnlyAlways }
 
 	public class ToolClickEventArgs : EventArgs {
 		readonly ToolBase tool;

@@ -12,8 +12,8 @@ using System.Windows.Forms;
 using Infragistics.Win.UltraWinScrollBar;
 
 namespace Infragistics.Win.UltraWinTree {
-	public enum NodeStyle { Default, Standard, CheckBox, CheckBoxTriState, OptionButton }
-	public enum NodeConnectorStyle { Default, None, Dotted, Solid, Dashed, Inset }
+	public enum NodeStyle { Default, Standard, CheckBox }
+	public enum NodeConnectorStyle { Default, None }
 
 	public class Override {
 		Appearance nodeAppearance;
@@ -138,8 +138,7 @@ namespace Infragistics.Win.UltraWinTree {
 			return nodeLevelOverrides.Count > 0 ? get(nodeLevelOverrides[0]) : unset;
 		}
 		bool HasCheckBox(UltraTreeNode node) {
-			NodeStyle style = Resolve(node, o => o.NodeStyle, NodeStyle.Default);
-			return style == NodeStyle.CheckBox || style == NodeStyle.CheckBoxTriState;
+			return Resolve(node, o => o.NodeStyle, NodeStyle.Default) == NodeStyle.CheckBox;
 		}
 		protected override void OnPaint(PaintEventArgs e) {
 			base.OnPaint(e);

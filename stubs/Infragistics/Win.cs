@@ -6,8 +6,8 @@ using System.Windows.Forms;
 
 namespace Infragistics.Win {
 	public enum DefaultableBoolean { Default, True, False }
-	public enum HAlign { Default, Left, Center, Right }
-	public enum UIElementBorderStyle { Default, None, Solid, Inset, Raised, Dotted, Dashed, Etched, Rounded1, Rounded4, InsetSoft, RaisedSoft, TwoColor }
+	public enum HAlign { Default, Center }
+	public enum UIElementBorderStyle { Default, None }
 	/// <summary>
 	/// Look of a tool or node. Image is an Image, or an index into the owner's image list.
 	/// </summary>

@@ -29,7 +29,7 @@ namespace Xheo.Licensing {
 		public string User { get { return user; } }
 		public string AbsoluteUser { get { return user; } }
 		public string AbsoluteOrganization { get { return organization; } }
-		public override string LicenseKey { get { return type + "|" + user + "|" + organization; } }
+		public override string LicenseKey { get { return String.Empty; } }
 		public override void Dispose() {
 		}
 	}
