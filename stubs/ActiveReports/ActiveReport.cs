@@ -125,9 +125,6 @@ namespace DataDynamics.ActiveReports {
 				LayoutLoader.Load(this, stream);
 			}
 		}
-		public void Run() {
-			Run(false);
-		}
 		/// <summary>
 		/// Raises ReportStart and lays the report out into Document's pages; syncDocument is accepted and the run is
 		/// always complete when Run returns.

@@ -1,6 +1,6 @@
 // Stands in for DataDynamics.ActiveReports.Document: the pages a report run produces. A page draws itself into any
 // rectangle of a Graphics (a viewer's surface or a printer page); the document prints its pages through
-// System.Drawing.Printing (PrintDocument, Print).
+// System.Drawing.Printing (PrintDocument).
 using System;
 using System.Collections;
 using System.Collections.Generic;
@@ -120,12 +120,6 @@ namespace DataDynamics.ActiveReports.Document {
 				};
 				return printDocument;
 			}
-		}
-		/// <summary>
-		/// Prints every page on the default printer.
-		/// </summary>
-		public void Print() {
-			PrintDocument.Print();
 		}
 	}
 }
