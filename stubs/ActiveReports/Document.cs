@@ -108,7 +108,7 @@ namespace DataDynamics.ActiveReports.Document {
 					if(next < pages.Count) {
 						Page page = pages[next++];
 						// Drawn into an image that is printed: Mono's printing places text drawn into a rectangle
-						// elsewhere than the lines and images around it, or leaves it out.
+						// elsewhere than the lines around it, or leaves it out.
 						using(Bitmap image = new Bitmap((int)(page.Width * PrintDpi), (int)(page.Height * PrintDpi))) {
 							image.SetResolution(PrintDpi, PrintDpi);
 							using(Graphics g = Graphics.FromImage(image))
