@@ -57,22 +57,12 @@ Public Class Repository
             For Each outlet In location.OutletCollection
 
                 outlet.Save()
-                For Each schedule As Objects.Mapping.RegularSchedule In outlet.RegularSchedule
-                    schedule.Save()
-                Next
-                For Each holiday As Objects.Mapping.HolidaySchedule In outlet.HolidaySchedule
-                    holiday.Save()
-                Next
+                SaveSchedules(outlet.RegularSchedule, outlet.HolidaySchedule)
 
                 For Each section In outlet.SectionCollection
 
                     section.Save()
-                    For Each schedule As Objects.Mapping.RegularSchedule In section.RegularSchedule
-                        schedule.Save()
-                    Next
-                    For Each holiday As Objects.Mapping.HolidaySchedule In section.HolidaySchedule
-                        holiday.Save()
-                    Next
+                    SaveSchedules(section.RegularSchedule, section.HolidaySchedule)
 
                     For Each table In section.TableCollection
 
@@ -87,6 +77,17 @@ Public Class Repository
         Next
 
 
+    End Sub
+
+    ''' <summary>
+    ''' Saves the weekly and holiday schedules of an outlet or a section.
+    ''' </summary>
+    Private Shared Sub SaveSchedules(ByVal ParamArray schedules() As DevExpress.Xpo.XPCollection)
+        For Each collection As DevExpress.Xpo.XPCollection In schedules
+            For Each schedule As DevExpress.Xpo.XPBaseObject In collection
+                schedule.Save()
+            Next
+        Next
     End Sub
 
     ''' <summary>
