@@ -20,6 +20,10 @@ Public Class MainForm
     '  Variables
     '####################################################################################################################################################################################################################################################################
     Private ServerThread As Thread
+    ''' <summary>
+    ''' Set by MainForm_Closing, whose Application.Exit raises Closing again.
+    ''' </summary>
+    Private Exiting As Boolean
 
     '####################################################################################################################################################################################################################################################################
     '  Instances
@@ -164,9 +168,11 @@ Public Class MainForm
 #Region " MainForm_Closing() "
 
     Private Sub MainForm_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+        If Exiting Then Return
+        Exiting = True
         Cursor.Current = Cursors.WaitCursor
         ' ServerThread is assigned only in MainForm_Load, and only when License is not Nothing.
-        ServerThread.Abort()
+        If Not ServerThread Is Nothing Then ServerThread.Abort()
         '---------------------------------------------------------------------------------
         Try
             Dim RegRoot As String = "Software\Pelvanix Software\Concept\Layouts"

@@ -11,6 +11,8 @@ Module Start
     ''' </summary>
     <STAThread()> Public Sub Main()
         Dim sp As MainForm = New MainForm
+        ' An exception of the message loop leaves Application.Run for the Catch below.
+        AddHandler Application.ThreadException, AddressOf RethrowThreadException
         Try
             Application.Run(sp)
         Catch ex As Exception
@@ -24,6 +26,12 @@ Module Start
             End Try
             Start.OnUnhandledError(sp, ex)
         End Try
+    End Sub
+    ''' <summary>
+    ''' Throws an exception of an event handler again, with its own stack, out of Application.Run.
+    ''' </summary>
+    Friend Sub RethrowThreadException(ByVal sender As Object, ByVal e As System.Threading.ThreadExceptionEventArgs)
+        System.Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(e.Exception).Throw()
     End Sub
     Public Sub OnUnhandledError(ByVal sender As Object, ByVal ex As Exception)
         Dim eForm As ErrorForm = New ErrorForm

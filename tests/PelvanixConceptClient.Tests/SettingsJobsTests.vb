@@ -209,6 +209,35 @@ Public Class SettingsJobsTests
                                        dialog.btnOk.PerformClick()
                                    End Sub)
     End Sub
+
+    ''' <summary>
+    ''' Runs act while the client's Config/Client.xml holds that text, then puts the file back.
+    ''' </summary>
+    Private Shared Sub WithClientConfig(ByVal text As String, ByVal act As System.Action)
+        Dim file As String = System.IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Config/Client.xml")
+        Dim kept As String = System.IO.File.ReadAllText(file)
+        System.IO.File.WriteAllText(file, text)
+        Try
+            act()
+        Finally
+            System.IO.File.WriteAllText(file, kept)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The menu or toolbar item that shows that bar item among the items and controls, or Nothing.
+    ''' </summary>
+    Private Shared Function Placed(ByVal items As IEnumerable, ByVal item As BarItem) As ToolStripItem
+        For Each o As Object In items
+            If TypeOf o Is ToolStripItem AndAlso o.Tag Is item Then Return o
+            Dim found As ToolStripItem = Nothing
+            If TypeOf o Is ToolStripDropDownItem Then found = Placed(o.DropDownItems, item)
+            If TypeOf o Is ToolStrip Then found = Placed(o.Items, item)
+            If TypeOf o Is Control AndAlso found Is Nothing Then found = Placed(o.Controls, item)
+            If found IsNot Nothing Then Return found
+        Next
+        Return Nothing
+    End Function
 #End Region
 
 #Region "Jobs"
@@ -479,7 +508,33 @@ Public Class SettingsJobsTests
         End Using
     End Sub
 
-    <Fact()> Public Sub FatalErrorIsShownAndReportedToTheMailService()
+    <Fact()> Public Sub ExitEndsTheMainWindowAndItsListener()
+        Dim setup As New AppDomainSetup
+        setup.ApplicationBase = AppDomain.CurrentDomain.BaseDirectory
+        setup.ConfigurationFile = AppDomain.CurrentDomain.SetupInformation.ConfigurationFile
+        Dim domain As AppDomain = AppDomain.CreateDomain("client", Nothing, setup)
+        WithClientConfig("<Client><DatabaseConnectionString>" & connection & "</DatabaseConnectionString></Client>", Sub() domain.DoCallBack(AddressOf RunAndExit))
+        Dim ended As String = CStr(domain.GetData("ended"))
+        AppDomain.Unload(domain)
+        Assert.Equal("closed|listener ended", ended)
+    End Sub
+
+    ''' <summary>
+    ''' In the client's domain, where Application.Exit ends only its forms: the main window behind the
+    ''' check, left through File > Exit once it shows.
+    ''' </summary>
+    Private Shared Sub RunAndExit()
+        Dim shell As MainForm = Client.BehindTheCheck()
+        Dim ended As String = ""
+        AddHandler shell.Closed, Sub() ended = "closed"
+        AddHandler shell.Shown, Sub() shell.BeginInvoke(New MethodInvoker(Sub() Placed(shell.Controls, shell.tbBtnExit).PerformClick()))
+        Application.Run(shell)
+        Dim listener As Threading.Thread = GetType(MainForm).GetField("ServerThread", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(shell)
+        If listener.Join(5000) Then ended &= "|listener ended"
+        AppDomain.CurrentDomain.SetData("ended", ended)
+    End Sub
+
+    <Fact()> Public Sub LoadFailureIsShownAndReportedToTheMailService()
         Dim root As String = System.IO.Path.GetFullPath(System.IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../.."))
         Dim probe As New System.Net.Sockets.TcpListener(System.Net.IPAddress.Loopback, 0)
         probe.Start()
@@ -499,21 +554,22 @@ Public Class SettingsJobsTests
             CType(config.SelectSingleNode("//add[@key='Pelvanix.Concept.Client.PelvanixWS.PelvanixWebService']"), System.Xml.XmlElement).SetAttribute("value", "http://127.0.0.1:" & port & "/")
             config.Save(clientExe & ".config")
             ' Started in a domain of its own as its users start it, the client ends at the licence
-            ' check; the fatal error is then reported there, where Application.Exit ends only its forms.
+            ' check; behind it there, MainForm_Load fails on a malformed Config/Client.xml and the
+            ' failure is reported where Application.Exit ends only the client's forms.
             Dim setup As New AppDomainSetup
             setup.ApplicationBase = AppDomain.CurrentDomain.BaseDirectory
             Dim domain As AppDomain = AppDomain.CreateDomain("client", Nothing, setup)
             Assert.Throws(Of System.ComponentModel.LicenseException)(Sub() domain.ExecuteAssembly(clientExe))
-            domain.DoCallBack(AddressOf ReportError)
+            WithClientConfig("<Client><DatabaseConnectionString>", Sub() domain.DoCallBack(AddressOf ReportLoadFailure))
             Dim shown As String = CStr(domain.GetData("shown"))
             AppDomain.Unload(domain)
 
-            Assert.Equal("boom|312 152|True", shown)
+            Assert.Matches("^Config file '.*Client\.xml' is missing\.\|312 152\|True$", shown)
             Dim mails As String() = System.IO.Directory.GetFiles(outbox)
             Assert.Equal(1, mails.Length)
             Dim report As String = System.IO.File.ReadAllText(mails(0))
             Assert.Contains("Subject: Concept Error Report", report)
-            Assert.Contains("System.InvalidOperationException: boom", report)
+            Assert.Contains("is missing. ---> System.Xml.XmlException", report)
             Assert.False(System.IO.File.Exists(System.IO.Path.Combine(System.IO.Path.GetTempPath(), "Concept Configuration Settings.xml")))
         Finally
             mail.Kill()
@@ -522,9 +578,10 @@ Public Class SettingsJobsTests
     End Sub
 
     ''' <summary>
-    ''' In the report's domain: the exported settings file Start.Main leaves, then the fatal error.
+    ''' In the report's domain: the exported settings file Start.Main leaves, then the main window
+    ''' behind the check, run and reported as Start.Main runs it.
     ''' </summary>
-    Private Shared Sub ReportError()
+    Private Shared Sub ReportLoadFailure()
         System.IO.File.WriteAllText(System.IO.Path.Combine(System.IO.Path.GetTempPath(), "Concept Configuration Settings.xml"), "<Settings />")
         WhenShown("ErrorForm", Sub(form)
                                    Dim dialog As ErrorForm = CType(form, ErrorForm)
@@ -536,7 +593,13 @@ Public Class SettingsJobsTests
                                    AppDomain.CurrentDomain.SetData("shown", shown)
                                    dialog.Close()
                                End Sub)
-        Global.Pelvanix.Concept.Client.Start.OnUnhandledError(Nothing, New InvalidOperationException("boom"))
+        Dim shell As MainForm = Client.BehindTheCheck()
+        AddHandler Application.ThreadException, AddressOf Global.Pelvanix.Concept.Client.Start.RethrowThreadException
+        Try
+            Application.Run(shell)
+        Catch ex As Exception
+            Global.Pelvanix.Concept.Client.Start.OnUnhandledError(shell, ex)
+        End Try
     End Sub
 #End Region
 
