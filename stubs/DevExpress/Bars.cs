@@ -191,7 +191,7 @@ namespace DevExpress.XtraBars {
 			bool inMenu = IsInMenu(view);
 			view.Enabled = enabled;
 			view.ToolTipText = hint;
-			view.Available = visibility == BarItemVisibility.Always || (visibility == BarItemVisibility.OnlyInToolbars && !inMenu);
+			view.Visible = visibility == BarItemVisibility.Always || (visibility == BarItemVisibility.OnlyInToolbars && !inMenu);
 			if(view is ToolStripControlHost) return;
 			view.Text = caption;
 			Image image = glyph;
