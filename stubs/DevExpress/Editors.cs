@@ -468,8 +468,14 @@ namespace DevExpress.XtraEditors {
 		ComboBox Combo {
 			get { return (ComboBox)inner; }
 		}
+		/// <summary>Enter and Escape in the open list close the list only: the form does not take them for its buttons.</summary>
+		class ListCombo : ComboBox {
+			protected override bool IsInputKey(Keys keyData) {
+				return DroppedDown && (keyData == Keys.Enter || keyData == Keys.Escape) || base.IsInputKey(keyData);
+			}
+		}
 		protected override Control CreateTextControl() {
-			ComboBox combo = new ComboBox();
+			ComboBox combo = new ListCombo();
 			combo.DropDownStyle = ComboBoxStyle.DropDown;
 			combo.SelectedIndexChanged += ComboIndexChanged;
 			combo.TextChanged += delegate {
