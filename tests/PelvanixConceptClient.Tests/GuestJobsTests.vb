@@ -339,6 +339,27 @@ Public Class GuestJobsTests
         Assert.Equal(1, Listed(inner))
     End Sub
 
+    ''' <summary>
+    ''' After a lookup the grid focuses a guest it shows, also when a search before it (a name
+    ''' typed while the lookup is on its first column, ID) showed none; Delete removes that guest.
+    ''' </summary>
+    <Fact()> Public Sub DeleteAfterALookupRemovesTheGuestFound()
+        Dim found As Pelvanix.Concept.Objects.Guests.Guest = NewGuest("Lena", "Lookedup")
+        Dim explorer As GuestExplorer = Host(New GuestExplorer)
+        explorer.DoGuestLookup(Nothing, Nothing, EventArgs.Empty)
+        explorer.txtSearch.EditValue = "Lookedup"
+        explorer.txtSearch.EditValue = ""
+        explorer.cmbSearchField.Text = "Name"
+        explorer.txtSearch.EditValue = "Lookedup"
+        Expect("MessageBoxForm", Sub(f) ClickButton(f, "Yes"))
+        Expect("MessageBoxForm", Sub(f) ClickButton(f, "OK"))
+        explorer.DoDeleteGuest(Nothing, Nothing, EventArgs.Empty)
+        ' Hiding the pane clears the filter of the shared guest list.
+        explorer.DoGuestLookup(Nothing, Nothing, EventArgs.Empty)
+        AssertAnswered()
+        Assert.Null(Stored(found.Oid))
+    End Sub
+
 #End Region
 
 #Region " Profile "

@@ -308,7 +308,9 @@ namespace DevExpress.XtraGrid.Views.Base {
 			ApplyFilter();
 			if (ColumnFilterChanged != null) ColumnFilterChanged(this, EventArgs.Empty);
 		}
+		/// <summary>Filters the rows; the focus stays on its row while that row is shown, else goes to the first shown row.</summary>
 		void ApplyFilter() {
+			object focused = GetRow(focusedRowHandle);
 			IBindingListView bv = list as IBindingListView;
 			if (bv != null && bv.SupportsFiltering) {
 				rebuilding = true;
@@ -321,6 +323,8 @@ namespace DevExpress.XtraGrid.Views.Base {
 				}
 			}
 			Rebuild();
+			int kept = focused == null ? -1 : list.IndexOf(focused);
+			FocusedRowHandle = rows.Contains(kept) ? kept : FirstDataRow();
 		}
 		#endregion
 
