@@ -29,6 +29,10 @@ Public Class OutletSettings
 
     End Sub
 
+    Protected Overrides Sub ScaleCore(ByVal dx As Single, ByVal dy As Single)
+        ScaleHoldingPages(tabSettings, Sub() MyBase.ScaleCore(dx, dy))
+    End Sub
+
 #Region " On Form Load"
 
     Private Sub Me_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load

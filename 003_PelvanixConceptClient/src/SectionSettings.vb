@@ -28,6 +28,10 @@ Public Class SectionSettings
 
            'Add any initialization after the InitializeComponent() call
        End Sub
+
+       Protected Overrides Sub ScaleCore(ByVal dx As Single, ByVal dy As Single)
+           ScaleHoldingPages(tabSettings, Sub() MyBase.ScaleCore(dx, dy))
+       End Sub
 #End Region
 
 #Region "Form Events"

@@ -13,6 +13,10 @@ Public Class Settings
 
     End Sub
 
+    Protected Overrides Sub ScaleCore(ByVal dx As Single, ByVal dy As Single)
+        ScaleHoldingPages(TabControl1, Sub() MyBase.ScaleCore(dx, dy))
+    End Sub
+
     Private Sub Settings_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ShowLocations()
         ' Setting SelectedIndex raises EditValueChanged, which fills the outlet list, so
