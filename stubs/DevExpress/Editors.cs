@@ -24,6 +24,14 @@ namespace DevExpress.XtraEditors {
 		public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
 		public ViewStyle Style { get; set; }
 		public StyleController StyleController { get; set; }
+		/// <summary>Mono draws a button's caption 4 pixels in from each edge and leaves out a line that does not fit
+		/// whole, so a button lower than a line and those 8 pixels showed no caption; the suite's draws it.</summary>
+		protected override void OnPaint(PaintEventArgs e) {
+			base.OnPaint(e);
+			if(TextRenderer.MeasureText(Text, Font).Height > ClientSize.Height - 8)
+				TextRenderer.DrawText(e.Graphics, Text, Font, ClientRectangle, Enabled ? ForeColor : SystemColors.GrayText,
+					TextFormatFlags.HorizontalCenter | TextFormatFlags.VerticalCenter | TextFormatFlags.SingleLine);
+		}
 	}
 
 	/// <summary>Base of the editors: an EditValue shown by an inner control, settings in a repository item.
