@@ -82,6 +82,18 @@ Partial Public Class Profile
         GuestDisplay()
     End Sub
 
+    ''' <summary>
+    ''' These labels are 13 pixels high, a line of their Tahoma. Where Tahoma is missing Mono draws them in
+    ''' DejaVu Sans, whose line is a pixel higher, and leaves out a line that does not fit whole, so they
+    ''' showed no text.
+    ''' </summary>
+    Protected Overrides Sub OnLoad(ByVal e As EventArgs)
+        For Each label As Label In New Label() {Label39, Label40, Label41, Label27, Label30}
+            label.Height = Math.Max(label.Height, TextRenderer.MeasureText(label.Text, label.Font).Height)
+        Next
+        MyBase.OnLoad(e)
+    End Sub
+
 End Class
 
 End Namespace
