@@ -7,12 +7,16 @@ using DevExpress.Xpo.Metadata;
 namespace DevExpress.Xpo {
 	/// <summary>
 	/// Base of persistent classes: the session and class info, Save/Delete/Reload through the session, one
-	/// association collection per member, and a type descriptor that shows public fields, properties and
-	/// dotted paths to data binding.
+	/// association collection per member, a type descriptor that shows public fields, properties and
+	/// dotted paths to data binding, and an edit that a bound control ends by saving the object.
 	/// </summary>
 	[NonPersistent]
 	[MemberDesignTimeVisibility(false)]
-	public abstract class XPBaseObject : IXPSimpleObject, ICustomTypeDescriptor {
+	public abstract class XPBaseObject : IXPSimpleObject, ICustomTypeDescriptor, IEditableObject {
+		/// <summary>
+		/// When true (the default), an object saves itself when a bound control ends its edit (IEditableObject.EndEdit).
+		/// </summary>
+		public static bool AutoSaveOnEndEdit = true;
 		Session session;
 		XPClassInfo classInfo;
 		Hashtable collections;
@@ -84,6 +88,14 @@ namespace DevExpress.Xpo {
 				return result;
 			}
 		}
+
+		#region IEditableObject
+		void IEditableObject.BeginEdit() { }
+		void IEditableObject.EndEdit() {
+			if(AutoSaveOnEndEdit) Save();
+		}
+		void IEditableObject.CancelEdit() { }
+		#endregion
 
 		#region ICustomTypeDescriptor
 		AttributeCollection ICustomTypeDescriptor.GetAttributes() { return TypeDescriptor.GetAttributes(this, true); }

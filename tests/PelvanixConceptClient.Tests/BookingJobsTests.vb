@@ -352,6 +352,34 @@ Public Class BookingJobsTests
         Assert.True(Stored(b).IsDeleted)
     End Sub
 
+    <Fact()> Public Sub StatusChosenInTheGridIsStored()
+        Dim ex As BookingExplorer = Explorer()
+        Dim day As New Date(2031, 6, 9)
+        Dim b As Booking = Book(day, New TimeSpan(19, 0, 0), "Booked")
+        OneDay(ex, day)
+        ' A click on the focused row's Status cell opens its combo, as the user's second click does.
+        ex.GridView1.FocusedRowHandle = 0
+        Dim y As Integer = 0
+        While Not ex.GridView1.CalcHitInfo(New Point(350, y)).InRow
+            y += 1
+        End While
+        Dim x As Integer = 0
+        While ex.GridView1.CalcHitInfo(New Point(x, y)).Column IsNot ex.gcStatus
+            x += 1
+        End While
+        GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(ex.gridBookings, New Object() {New MouseEventArgs(MouseButtons.Left, 1, x + 2, y + 2, 0)})
+        Dim combo As DevExpress.XtraEditors.ComboBoxEdit = Nothing
+        Dim until As Date = Now.AddSeconds(5)
+        While combo Is Nothing AndAlso Now < until
+            Application.DoEvents()
+            For Each c As Control In ex.gridBookings.Controls
+                If TypeOf c Is DevExpress.XtraEditors.ComboBoxEdit Then combo = CType(c, DevExpress.XtraEditors.ComboBoxEdit)
+            Next
+        End While
+        combo.SelectedItem = Status("Seated")
+        Assert.Equal("Seated", Stored(b).Status.Description)
+    End Sub
+
     <Fact()> Public Sub HoldIsStoredWithoutGuestOrStatus()
         Dim day As New Date(2031, 4, 28)
         Dim dlg As New BookingDialog

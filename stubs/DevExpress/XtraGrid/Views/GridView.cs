@@ -467,7 +467,7 @@ namespace DevExpress.XtraGrid.Views.Grid {
 			}
 			Rebuild();
 		}
-		/// <summary>Writes an edited value back through the field's property descriptor, converted to its type.</summary>
+		/// <summary>Writes an edited value back through the field's property descriptor, converted to its type, within the row's edit (IEditableObject).</summary>
 		void Post(object value) {
 			object owner;
 			PropertyDescriptor pd = Resolve(GetRow(editorRow), editorColumn.FieldName, out owner);
@@ -481,7 +481,10 @@ namespace DevExpress.XtraGrid.Views.Grid {
 					return;
 				}
 			}
+			IEditableObject row = GetRow(editorRow) as IEditableObject;
+			if (row != null) row.BeginEdit();
 			pd.SetValue(owner, value);
+			if (row != null) row.EndEdit();
 			grid.Invalidate();
 		}
 		#endregion
