@@ -58,21 +58,31 @@ namespace DevExpress.Xpo {
 		public bool IsLoaded { get { return isLoaded; } }
 
 		public void Load() {
-			if(isLoaded) return;
-			objects = new ArrayList(session.GetObjects(classInfo, criteria, sorting, null, false));
+			if(!isLoaded) Load(false);
+		}
+		void Load(bool reload) {
+			objects = new ArrayList(session.LoadObjects(classInfo, criteria, sorting, null, false, reload));
 			isLoaded = true;
 			Sort();
 			if(links != null) links = new ArrayList(objects);
 			OnListChanged(ListChangedType.Reset, -1);
 		}
 		/// <summary>
-		/// Reads the objects again, so that objects saved or deleted since the first load show.
+		/// Reads the objects again, so that objects saved or deleted since the first load show, with their
+		/// stored values, and so their loaded one-to-many association collections: edits not saved are dropped.
 		/// </summary>
 		public void Reload() {
 			if(owner != null && session.IsNewObject(owner)) return;
 			isLoaded = false;
 			objects.Clear();
-			Load();
+			touched.Clear();
+			Load(true);
+			foreach(object obj in objects) {
+				XPBaseObject parent = obj as XPBaseObject;
+				if(parent != null)
+					foreach(XPCollection children in parent.OwnedCollections)
+						if(children.isLoaded && children.links == null) children.Reload();
+			}
 		}
 		void SortingChanged(object sender, EventArgs e) {
 			if(!isLoaded) return;

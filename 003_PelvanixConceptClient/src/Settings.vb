@@ -378,10 +378,6 @@ Public Class Settings
         ' Reloads the location collection so edits made here are not kept; Escape runs this too,
         ' since btnCancel is the form's CancelButton.
         Repository.LocationCollection.Reload()
-        ' What was removed here reads its stored parent back, so that no later save detaches it.
-        For Each removed As DevExpress.Xpo.XPBaseObject In Repository.RemovedObjects
-            removed.Reload()
-        Next
         Repository.RemovedObjects.Clear()
     End Sub
 End Class

@@ -422,6 +422,42 @@ Public Class SettingsJobsTests
         Assert.NotNull(FindSection("Dining Room"))
     End Sub
 
+    <Fact()> Public Sub CancelForgetsEditsOfOutletSectionTablesAndSchedules()
+        Dim before As String = Venue()
+        Using settings As Settings = OpenSettings()
+            settings.TabControl1.SelectedTab = settings.tabOutlets
+            Pick(settings.lvOutlets, "My Restaurant")
+            WhenShown("OutletSettings", Sub(form)
+                                            Dim dialog As OutletSettings = CType(form, OutletSettings)
+                                            dialog.txtOutletName.Text = "Terrace"
+                                            ScheduleOf(dialog.Outlet.RegularSchedule, 1).IsOpen = False
+                                            HolidayWhenShown(New Date(2026, 12, 25), "Christmas")
+                                            Click(dialog.lnkAddHoliday)
+                                            dialog.btnOk.PerformClick()
+                                        End Sub)
+            settings.btnOutletProperties.PerformClick()
+            settings.TabControl1.SelectedTab = settings.tabSections
+            Pick(settings.lvSections, "Dining Room")
+            WhenShown("SectionSettings", Sub(form)
+                                             Dim dialog As SectionSettings = CType(form, SectionSettings)
+                                             dialog.spinTableTurn.Value = 60
+                                             Pick(dialog.lvTables, "11")
+                                             dialog.btnRemoveTable.PerformClick()
+                                             dialog.btnOk.PerformClick()
+                                         End Sub)
+            settings.btnSectionProperties.PerformClick()
+            settings.btnCancel.PerformClick()
+        End Using
+        Assert.Equal(before, Venue())
+        ' Settings opened again shows the stored venue, and its OK stores nothing that was cancelled.
+        Using settings As Settings = OpenSettings()
+            Assert.Equal(New String() {"My Restaurant"}, Texts(settings.lvOutlets))
+            settings.btnOk.PerformClick()
+        End Using
+        Reload()
+        Assert.Equal(before, Venue())
+    End Sub
+
     <Fact()> Public Sub CancelledNewSectionIsNotStored()
         Using settings As Settings = OpenSettings()
             settings.TabControl1.SelectedTab = settings.tabSections
