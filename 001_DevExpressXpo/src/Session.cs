@@ -480,7 +480,8 @@ namespace DevExpress.Xpo {
 		/// <summary>
 		/// Removes from the database every object marked deleted that no live object refers to (by reference
 		/// or many-to-many link), together with its deletion record and its links; a purged object counts as
-		/// new again.
+		/// new again. What the database will not remove, as a row that stays still refers to it (a deleted
+		/// object kept for its live referrers needs its parent and its deletion record), stays in place.
 		/// </summary>
 		public void PurgeDeletedObjects() {
 			XPClassInfo deletedInfo = GetClassInfo(typeof(XPDeletedObject));
@@ -504,7 +505,6 @@ namespace DevExpress.Xpo {
 			pending.AddRange(records);
 			while(pending.Count > 0) {
 				ArrayList failed = new ArrayList();
-				Exception error = null;
 				foreach(IXPSimpleObject obj in pending) {
 					try {
 						Run(obj.ClassInfo, () => {
@@ -513,12 +513,11 @@ namespace DevExpress.Xpo {
 						});
 						cache.Remove(obj);
 						purged[obj] = null;
-					} catch(SqlExecutionErrorException e) {
+					} catch(SqlExecutionErrorException) {
 						failed.Add(obj);
-						error = e;
 					}
 				}
-				if(failed.Count == pending.Count) throw error;
+				if(failed.Count == pending.Count) break;
 				pending = failed;
 			}
 		}

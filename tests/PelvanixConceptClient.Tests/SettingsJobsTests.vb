@@ -535,6 +535,25 @@ Public Class SettingsJobsTests
         Assert.Equal(before, Venue())
     End Sub
 
+    <Fact()> Public Sub ImportAfterACancelledSectionRestoresTheExportedVenue()
+        Using settings As Settings = OpenSettings()
+            settings.TabControl1.SelectedTab = settings.tabSections
+            WhenShown("SectionSettings", Sub(form) CType(form, SectionSettings).btnCancel.PerformClick())
+            settings.btnSectionAdd.PerformClick()
+            settings.btnOk.PerformClick()
+        End Using
+        Dim before As String = Venue()
+        ' File > Export Configuration Settings, then File > Import > Configuration Settings of that file.
+        Dim shell As MainForm = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(MainForm)), MainForm)
+        GC.SuppressFinalize(shell)
+        Dim file As String = IO.Path.GetTempFileName()
+        shell.ExportConfigurationSettings(file)
+        GetType(MainForm).GetMethod("ImportConfiguration", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(shell, New Object() {file})
+        IO.File.Delete(file)
+        Reload()
+        Assert.Equal(before, Venue())
+    End Sub
+
     <Fact()> Public Sub AboutShowsTheLicence()
         Client.Start("Professional")
         Using about As New About
