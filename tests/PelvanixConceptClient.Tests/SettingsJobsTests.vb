@@ -211,6 +211,21 @@ Public Class SettingsJobsTests
     End Sub
 
     ''' <summary>
+    ''' Once the outlet dialog shows: renames the outlet Terrace, closes Monday in the weekly grid
+    ''' (which edits the outlet's schedules), adds a Christmas holiday and presses OK.
+    ''' </summary>
+    Private Shared Sub TerraceWhenShown()
+        WhenShown("OutletSettings", Sub(form)
+                                        Dim dialog As OutletSettings = CType(form, OutletSettings)
+                                        dialog.txtOutletName.Text = "Terrace"
+                                        ScheduleOf(dialog.Outlet.RegularSchedule, 1).IsOpen = False
+                                        HolidayWhenShown(New Date(2026, 12, 25), "Christmas")
+                                        Click(dialog.lnkAddHoliday)
+                                        dialog.btnOk.PerformClick()
+                                    End Sub)
+    End Sub
+
+    ''' <summary>
     ''' Runs act while the client's Config/Client.xml holds that text, then puts the file back.
     ''' </summary>
     Private Shared Sub WithClientConfig(ByVal text As String, ByVal act As System.Action)
@@ -287,15 +302,7 @@ Public Class SettingsJobsTests
             settings.TabControl1.SelectedTab = settings.tabOutlets
             settings.btnOutletAdd.PerformClick()
             Pick(settings.lvOutlets, "New Outlet")
-            WhenShown("OutletSettings", Sub(form)
-                                            Dim dialog As OutletSettings = CType(form, OutletSettings)
-                                            dialog.txtOutletName.Text = "Terrace"
-                                            ' Monday closed in the weekly grid, which edits the outlet's schedules.
-                                            ScheduleOf(dialog.Outlet.RegularSchedule, 1).IsOpen = False
-                                            HolidayWhenShown(New Date(2026, 12, 25), "Christmas")
-                                            Click(dialog.lnkAddHoliday)
-                                            dialog.btnOk.PerformClick()
-                                        End Sub)
+            TerraceWhenShown()
             settings.btnOutletProperties.PerformClick()
             Assert.Equal(New String() {"My Restaurant", "Terrace"}, Texts(settings.lvOutlets))
             settings.btnOk.PerformClick()
@@ -427,14 +434,7 @@ Public Class SettingsJobsTests
         Using settings As Settings = OpenSettings()
             settings.TabControl1.SelectedTab = settings.tabOutlets
             Pick(settings.lvOutlets, "My Restaurant")
-            WhenShown("OutletSettings", Sub(form)
-                                            Dim dialog As OutletSettings = CType(form, OutletSettings)
-                                            dialog.txtOutletName.Text = "Terrace"
-                                            ScheduleOf(dialog.Outlet.RegularSchedule, 1).IsOpen = False
-                                            HolidayWhenShown(New Date(2026, 12, 25), "Christmas")
-                                            Click(dialog.lnkAddHoliday)
-                                            dialog.btnOk.PerformClick()
-                                        End Sub)
+            TerraceWhenShown()
             settings.btnOutletProperties.PerformClick()
             settings.TabControl1.SelectedTab = settings.tabSections
             Pick(settings.lvSections, "Dining Room")
