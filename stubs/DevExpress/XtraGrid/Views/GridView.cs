@@ -469,8 +469,8 @@ namespace DevExpress.XtraGrid.Views.Grid {
 		}
 		/// <summary>Writes an edited value back through the field's property descriptor, converted to its type, within the row's edit (IEditableObject).</summary>
 		void Post(object value) {
-			object owner;
-			PropertyDescriptor pd = Resolve(GetRow(editorRow), editorColumn.FieldName, out owner);
+			object owner, row = GetRow(editorRow);
+			PropertyDescriptor pd = Resolve(row, editorColumn.FieldName, out owner);
 			if (pd == null || pd.IsReadOnly) return;
 			Type t = Nullable.GetUnderlyingType(pd.PropertyType) ?? pd.PropertyType;
 			if (value != null && !t.IsInstanceOfType(value)) {
@@ -481,10 +481,10 @@ namespace DevExpress.XtraGrid.Views.Grid {
 					return;
 				}
 			}
-			IEditableObject row = GetRow(editorRow) as IEditableObject;
-			if (row != null) row.BeginEdit();
+			IEditableObject edit = row as IEditableObject;
+			if (edit != null) edit.BeginEdit();
 			pd.SetValue(owner, value);
-			if (row != null) row.EndEdit();
+			if (edit != null) edit.EndEdit();
 			grid.Invalidate();
 		}
 		#endregion
