@@ -9,7 +9,7 @@ Public Class Repository
     Public Shared LocationCollection As DevExpress.Xpo.XPCollection
     ''' <summary>
     ''' Locations, outlets, sections, tables and holidays taken out in the Settings dialogs;
-    ''' SaveLocations deletes them.
+    ''' SaveLocations deletes them with their children.
     ''' </summary>
     Public Shared RemovedObjects As New ArrayList
 
@@ -46,7 +46,7 @@ Public Class Repository
 
 
         For Each removed As DevExpress.Xpo.XPBaseObject In RemovedObjects
-            removed.Delete()
+            DeleteWithChildren(removed)
         Next
         RemovedObjects.Clear()
 
@@ -77,6 +77,29 @@ Public Class Repository
         Next
 
 
+    End Sub
+
+    ''' <summary>
+    ''' Deletes a removed object with its children before it, as ClearLocations does: a section's
+    ''' schedules and tables, an outlet's schedules (Settings removes only outlets without sections
+    ''' and locations without outlets).
+    ''' </summary>
+    Private Shared Sub DeleteWithChildren(ByVal removed As DevExpress.Xpo.XPBaseObject)
+        Dim children As New ArrayList
+        If TypeOf removed Is Objects.Mapping.Outlet Then
+            Dim o As Objects.Mapping.Outlet = CType(removed, Objects.Mapping.Outlet)
+            children.AddRange(o.HolidaySchedule)
+            children.AddRange(o.RegularSchedule)
+        ElseIf TypeOf removed Is Objects.Mapping.Section Then
+            Dim s As Objects.Mapping.Section = CType(removed, Objects.Mapping.Section)
+            children.AddRange(s.HolidaySchedule)
+            children.AddRange(s.RegularSchedule)
+            children.AddRange(s.TableCollection)
+        End If
+        For Each child As DevExpress.Xpo.XPBaseObject In children
+            child.Delete()
+        Next
+        removed.Delete()
     End Sub
 
     ''' <summary>

@@ -542,12 +542,38 @@ Public Class SettingsJobsTests
             settings.btnSectionAdd.PerformClick()
             settings.btnOk.PerformClick()
         End Using
+        ImportRestoresTheExport(Sub()
+                                End Sub)
+    End Sub
+
+    <Fact()> Public Sub ImportAfterARemovedSectionAndOutletRestoresTheExportedVenue()
+        ImportRestoresTheExport(Sub()
+                                    Using settings As Settings = OpenSettings()
+                                        settings.TabControl1.SelectedTab = settings.tabSections
+                                        Pick(settings.lvSections, "Dining Room")
+                                        Answer("Yes")
+                                        settings.btnSectionRemove.PerformClick()
+                                        settings.TabControl1.SelectedTab = settings.tabOutlets
+                                        Pick(settings.lvOutlets, "My Restaurant")
+                                        Answer("Yes")
+                                        settings.btnOutletRemove.PerformClick()
+                                        Assert.Equal(0, settings.lvOutlets.Items.Count)
+                                        settings.btnOk.PerformClick()
+                                    End Using
+                                End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' File > Export Configuration Settings, the change, then File > Import > Configuration Settings of
+    ''' that file: the venue read back is the exported one.
+    ''' </summary>
+    Private Sub ImportRestoresTheExport(ByVal change As System.Action)
         Dim before As String = Venue()
-        ' File > Export Configuration Settings, then File > Import > Configuration Settings of that file.
         Dim shell As MainForm = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(MainForm)), MainForm)
         GC.SuppressFinalize(shell)
         Dim file As String = IO.Path.GetTempFileName()
         shell.ExportConfigurationSettings(file)
+        change()
         GetType(MainForm).GetMethod("ImportConfiguration", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(shell, New Object() {file})
         IO.File.Delete(file)
         Reload()
