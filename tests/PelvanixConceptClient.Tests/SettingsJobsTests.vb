@@ -395,6 +395,15 @@ Public Class SettingsJobsTests
     End Sub
 
     <Fact()> Public Sub RemovedSectionAndOutletStayRemovedAfterOk()
+        RemoveSectionAndOutletThenOk()
+        Reload()
+        Assert.Equal(0, CType(Repository.LocationCollection(0), Location).OutletCollection.Count)
+    End Sub
+
+    ''' <summary>
+    ''' Settings: Sections > Dining Room > Remove > Yes, Outlets > My Restaurant > Remove > Yes, Ok.
+    ''' </summary>
+    Private Shared Sub RemoveSectionAndOutletThenOk()
         Using settings As Settings = OpenSettings()
             settings.TabControl1.SelectedTab = settings.tabSections
             Pick(settings.lvSections, "Dining Room")
@@ -408,8 +417,6 @@ Public Class SettingsJobsTests
             Assert.Equal(0, settings.lvOutlets.Items.Count)
             settings.btnOk.PerformClick()
         End Using
-        Reload()
-        Assert.Equal(0, CType(Repository.LocationCollection(0), Location).OutletCollection.Count)
     End Sub
 
     <Fact()> Public Sub CancelForgetsAddedLocationAndRemovedSection()
@@ -547,20 +554,7 @@ Public Class SettingsJobsTests
     End Sub
 
     <Fact()> Public Sub ImportAfterARemovedSectionAndOutletRestoresTheExportedVenue()
-        ImportRestoresTheExport(Sub()
-                                    Using settings As Settings = OpenSettings()
-                                        settings.TabControl1.SelectedTab = settings.tabSections
-                                        Pick(settings.lvSections, "Dining Room")
-                                        Answer("Yes")
-                                        settings.btnSectionRemove.PerformClick()
-                                        settings.TabControl1.SelectedTab = settings.tabOutlets
-                                        Pick(settings.lvOutlets, "My Restaurant")
-                                        Answer("Yes")
-                                        settings.btnOutletRemove.PerformClick()
-                                        Assert.Equal(0, settings.lvOutlets.Items.Count)
-                                        settings.btnOk.PerformClick()
-                                    End Using
-                                End Sub)
+        ImportRestoresTheExport(AddressOf RemoveSectionAndOutletThenOk)
     End Sub
 
     ''' <summary>
