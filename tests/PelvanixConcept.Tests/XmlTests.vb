@@ -14,12 +14,23 @@ Public Class XmlTests
         guest.MemberNumber = "240103120000"
         guest.PointsTotal = 40
         guest.Note = "Window table"
+        guest.SpouseName = "William"
+        guest.Children = "Byron"
+        guest.AmountSpent = 12.5
         Dim address As New Address
         address.Street = "1 Main Street"
         guest.AddressCollection.Add(address)
         guest.Save()
 
-        Dim copy As New Guest(guest.ToXml())
+        ' Written and read back where the decimal separator is a comma.
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Dim copy As Guest
+        Try
+            copy = New Guest(guest.ToXml())
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
 
         Assert.Equal(guest.Oid, copy.Oid)
         Assert.Equal(guest.FullName(), copy.FullName())
@@ -27,6 +38,9 @@ Public Class XmlTests
         Assert.Equal("240103120000", copy.MemberNumber)
         Assert.Equal(40, copy.PointsTotal)
         Assert.Equal("Window table", copy.Note)
+        Assert.Equal("William", copy.SpouseName)
+        Assert.Equal("Byron", copy.Children)
+        Assert.Equal(12.5, copy.AmountSpent)
     End Sub
 
     <Fact>

@@ -194,7 +194,7 @@ Namespace Objects.Guests
             xmlNodeGot = doc.SelectSingleNode("//PointsTotal")
             If Not xmlNodeGot Is Nothing Then Me.PointsTotal = CInt(xmlNodeGot.InnerText)
             xmlNodeGot = doc.SelectSingleNode("//AmountSpent")
-            If Not xmlNodeGot Is Nothing Then Me.AmountSpent = CDbl(xmlNodeGot.InnerText)
+            If Not xmlNodeGot Is Nothing Then Me.AmountSpent = XmlConvert.ToDouble(xmlNodeGot.InnerText)
             xmlNodeGot = doc.SelectSingleNode("//PrefixName")
             If Not xmlNodeGot Is Nothing Then Me.Title = CStr(xmlNodeGot.InnerText)
             xmlNodeGot = doc.SelectSingleNode("//FirstName")
@@ -213,6 +213,10 @@ Namespace Objects.Guests
             If Not xmlNodeGot Is Nothing Then Me.JobTitle = CStr(xmlNodeGot.InnerText)
             xmlNodeGot = doc.SelectSingleNode("//Notes")
             If Not xmlNodeGot Is Nothing Then Me.Note = CStr(xmlNodeGot.InnerText)
+            xmlNodeGot = doc.SelectSingleNode("//SpouseName")
+            If Not xmlNodeGot Is Nothing Then Me.SpouseName = CStr(xmlNodeGot.InnerText)
+            xmlNodeGot = doc.SelectSingleNode("//Children")
+            If Not xmlNodeGot Is Nothing Then Me.Children = CStr(xmlNodeGot.InnerText)
         End Sub
 
         Public Function ToXml() As String
