@@ -98,14 +98,19 @@ Class DailyTableSheet
 
     Const interval As Integer = 15
 
-    Public Sub New()
+    Public Sub New(ByVal section As Section, ByVal [date] As DateTime)
+        currentSection = section
+        Me.Date = [date].Date
+        Dim schedule As ISchedule = section.GetScheduleForDate([date])
+        OpeningTime = Me.Date.Add(schedule.OpeningTime.TimeOfDay)
+        ClosingTime = Me.Date.Add(schedule.ClosingTime.TimeOfDay)
         Dim time As DateTime = OpeningTime
         Do
             For Each t As Table In currentSection.TableCollection
                 TimeSlots.Add(New TableSlot(t))
             Next
-            time.AddMinutes(15)
-        Loop Until time = ClosingTime
+            time = time.AddMinutes(15)
+        Loop Until time >= ClosingTime
     End Sub
     Private OpeningTime As DateTime
     Private ClosingTime As DateTime

@@ -41,4 +41,17 @@ Public Class TableManagementTests
         Assert.Null(CType(at2030.TableSlots(tableA.Oid.ToString), TableSlot).Booking)
     End Sub
 
+    <Fact>
+    Public Sub DailyTableSheetHoldsEachTableEachQuarterOfTheDay()
+        Dim section As Section = Database.NewSection()
+        section.TableCollection.Add(New Table)
+        section.TableCollection.Add(New Table)
+
+        ' Wednesday 3 January 2024: open 13:00 to 23:00, 40 quarters for each of the two tables.
+        Dim sheet As New DailyTableSheet(section, New Date(2024, 1, 3, 12, 0, 0))
+
+        Assert.Equal(New Date(2024, 1, 3), sheet.Date)
+        Assert.Equal(80, sheet.TimeSlots.Count)
+    End Sub
+
 End Class
