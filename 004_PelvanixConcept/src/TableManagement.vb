@@ -72,15 +72,17 @@ Public Class TableManagement
             Dim slotSpan As TimeSpan = bs
             ' Example: an 18:00 booking with 90 turn minutes and a 30-minute interval marks 18:00,
             ' 18:30 and 19:00, then stops at 19:30. The Catch skips any start time that is off the
-            ' slot grid and any table that has no slot here.
+            ' slot grid; a table that has no slot here is skipped alone.
             Do
                 Dim ts As TimeSlot
                 Try
                     ts = availableDay.TimeSlots(slotSpan.ToString)
                     'get the booking table IDs
                     For Each t As Table In b.Tables
-                        Dim bookedSlot As TableSlot = ts.TableSlots.Item(t.Oid.ToString)
-                        bookedSlot.Booking = b
+                        If ts.TableSlots.Contains(t.Oid.ToString) Then
+                            Dim bookedSlot As TableSlot = ts.TableSlots.Item(t.Oid.ToString)
+                            bookedSlot.Booking = b
+                        End If
                     Next
                 Catch
                 End Try
