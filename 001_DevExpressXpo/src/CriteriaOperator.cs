@@ -65,9 +65,11 @@ namespace DevExpress.Xpo {
 			IConvertible conv = value as IConvertible;
 			if(conv != null)
 				value = conv.ToString(CultureInfo.InvariantCulture);
-			else
+			else if(value != null)
 				value = value.ToString();
-			w.WriteAttributeString(string.Empty, "PropertyValue", string.Empty, value as string);
+			// A null value writes no attribute, so ReadXml reads it back as null.
+			if(value != null)
+				w.WriteAttributeString(string.Empty, "PropertyValue", string.Empty, value as string);
 		}
 		private object operandValue;
 		[XmlAttribute()]

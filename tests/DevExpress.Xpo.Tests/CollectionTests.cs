@@ -163,6 +163,13 @@ namespace DevExpress.Xpo.Tests {
 		}
 
 		[Fact]
+		public void ACriteriaWithANullValueIsSavedAsXmlAndReadBack() {
+			BinaryOperator read = (BinaryOperator)CriteriaXml.Xml2Criteria(CriteriaXml.Criteria2Xml(new BinaryOperator("Note", null)));
+			Assert.Equal("Note", ((OperandProperty)read.LeftOperand).PropertyName);
+			Assert.Null(((OperandValue)read.RightOperand).Value);
+		}
+
+		[Fact]
 		public void AMalformedFilterIsRefused() {
 			Assert.Throws<InvalidCriteriaFormatException>(() => RowFilterParser.Parse("[LastName] LIKE 'O''Neil"));
 			Assert.Throws<InvalidCriteriaFormatException>(() => RowFilterParser.Parse("[Size] >= AND [Note] = '{0}'"));
