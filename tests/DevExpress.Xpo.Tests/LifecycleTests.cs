@@ -22,6 +22,23 @@ namespace DevExpress.Xpo.Tests {
 		public GiftVoucher(Session session) : base(session) { }
 		public string Recipient;
 	}
+	/// <summary>
+	/// Between the own tables of Voucher and StaffVoucher: a class kept in its parent's table and one that is
+	/// not persistent.
+	/// </summary>
+	[MapInheritance(MapInheritanceType.ParentTable)]
+	public class DiscountVoucher : Voucher {
+		public DiscountVoucher(Session session) : base(session) { }
+		public int Percent;
+	}
+	[NonPersistent]
+	public class NamedVoucher : DiscountVoucher {
+		public NamedVoucher(Session session) : base(session) { }
+	}
+	public class StaffVoucher : NamedVoucher {
+		public StaffVoucher(Session session) : base(session) { }
+		public string Staff;
+	}
 
 	/// <summary>
 	/// Objects saved through the session and read back through another one, against the SQL Server stand-in.
@@ -177,6 +194,19 @@ namespace DevExpress.Xpo.Tests {
 			Assert.Equal("Ann", ((GiftVoucher)loaded).Recipient);
 			Assert.Equal(25m, loaded.Amount);
 			Assert.IsType<Voucher>(Reload<Voucher>(fresh, plain.Oid));
+		}
+
+		[Fact]
+		public void ClassesBetweenOwnTablesInTheirParentsTableOrNotPersistentAreStored() {
+			StaffVoucher staff = new StaffVoucher(session);
+			staff.Code = "S1";
+			staff.Percent = 20;
+			staff.Staff = "Bea";
+			staff.Save();
+			StaffVoucher loaded = Reload<StaffVoucher>(Database.Fresh(session), staff.Oid);
+			Assert.Equal("S1", loaded.Code);
+			Assert.Equal(20, loaded.Percent);
+			Assert.Equal("Bea", loaded.Staff);
 		}
 
 		[Fact]

@@ -47,11 +47,11 @@ namespace DevExpress.Xpo.Generators {
 					// A null query, such as an update with nothing to set, is skipped for that
 					// table.
 					if(q != null) qc.Add(q);
-					// Re-targets ClassInfo so that the next GenerateSql call builds SQL for the
-					// base class's table. The generator therefore carries state between
-					// iterations.
-					if(currentClassInfo.BaseClass != null) ClassInfo = currentClassInfo.BaseClass;
 				}
+				// Re-targets ClassInfo so that the next GenerateSql call builds SQL for the
+				// base class's table. The generator therefore carries state between
+				// iterations.
+				if(currentClassInfo.BaseClass != null) ClassInfo = currentClassInfo.BaseClass;
 				currentClassInfo = currentClassInfo.BaseClass;
 			} while(currentClassInfo != null);
 			if(reverse)

@@ -284,7 +284,8 @@ namespace DevExpress.Xpo.Metadata {
 
 		/// <summary>
 		/// The class whose table holds this member's column when it is reached from branch: for a key every
-		/// own-table class of the chain, otherwise the topmost persistent class between branch and the owner.
+		/// own-table class of the chain, otherwise the topmost persistent class between branch and the owner,
+		/// or a persistent owner when branch is one of its base classes.
 		/// </summary>
 		internal XPClassInfo GetMappingClass(XPClassInfo branch) {
 			if(IsKey) return branch.TableClass;
@@ -293,10 +294,13 @@ namespace DevExpress.Xpo.Metadata {
 				if(ci.IsPersistent) found = ci;
 				if(ci == Owner) return found == null ? null : found.TableClass;
 			}
-			return null;
+			return Owner.IsPersistent ? Owner.TableClass : null;
 		}
+		/// <summary>
+		/// True when the column lies in the table of classInfo (its parent's table for a class mapped there).
+		/// </summary>
 		public bool IsMappingClass(XPClassInfo classInfo) {
-			return GetMappingClass(classInfo) == classInfo;
+			return GetMappingClass(classInfo) == classInfo.TableClass;
 		}
 		public string GetMappingTable(XPClassInfo branch) {
 			XPClassInfo ci = GetMappingClass(branch);
