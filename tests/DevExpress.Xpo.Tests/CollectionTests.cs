@@ -163,6 +163,25 @@ namespace DevExpress.Xpo.Tests {
 		}
 
 		[Fact]
+		public void AnOrGroupWithANullCheckOnAPathKeepsObjectsWithoutTheReference() {
+			Booking alone = new Booking();
+			alone.TakenBy = "Or";
+			alone.Save();
+			foreach(string name in new string[] { "Kent", "Lee" }) {
+				Booking booking = new Booking();
+				booking.TakenBy = "Or";
+				booking.Size = name.Length;
+				booking.Guest = new Guest();
+				booking.Guest.LastName = name;
+				booking.Save();
+			}
+			XPCollection found = new XPCollection(typeof(Booking), new GroupOperator(new BinaryOperator("TakenBy", "Or"),
+				new GroupOperator(GroupOperatorType.Or, new NullOperator("Guest.LastName"), new BinaryOperator("Size", 4))));
+			Assert.Equal(2, found.Count);
+			Assert.True(found.Contains(alone));
+		}
+
+		[Fact]
 		public void ACriteriaWithANullValueIsSavedAsXmlAndReadBack() {
 			BinaryOperator read = (BinaryOperator)CriteriaXml.Xml2Criteria(CriteriaXml.Criteria2Xml(new BinaryOperator("Note", null)));
 			Assert.Equal("Note", ((OperandProperty)read.LeftOperand).PropertyName);

@@ -430,7 +430,7 @@ namespace DevExpress.Xpo.Generators {
 		}
 		object ICriteriaProcessor.ProcessOperator(NullOperator theOperator) {
 			XPMemberInfo prop;
-			AssociationNode node = GetPropertyNode(theOperator.Operand.PropertyName, true, out prop);
+			AssociationNode node = GetPropertyNode(theOperator.Operand.PropertyName, !forceLeftJoin, out prop);
 			string res = string.Empty;
 			// Every key column must be null, joined with "and".
 			foreach (MemberRecord m in GetMembers(prop)) {
