@@ -95,8 +95,8 @@ namespace DevExpress.Xpo.Generators {
 		protected internal virtual string GetIndex() { return "N" + (indexCount++).ToString(); }
 		string GetJoinCondition(string leftAlias, string rightAlias, XPMemberInfo leftMember, XPMemberInfo rightMember) {
 			// A single key column compares the two mapped fields. A composite key gets one
-			// equality per persistent sub-member, using the same field name on both sides, e.g.
-			// "N0.[A] = N1.[A] and N0.[B] = N1.[B]".
+			// equality per persistent sub-member, prefixed on the left by a reference's field, e.g.
+			// "N0.[CustA] = N1.[A] and N0.[CustB] = N1.[B]".
 			if (rightMember.SubMembers.Count == 0) {
 				return string.Format(CultureInfo.InvariantCulture, "{0}.[{2}] = {1}.[{3}]", leftAlias, rightAlias, leftMember.MappingField, rightMember.MappingField);
 			}
@@ -104,7 +104,7 @@ namespace DevExpress.Xpo.Generators {
 				string res = "";
 				foreach (XPMemberInfo subMember in rightMember.SubMembers) {
 					if (subMember.IsPersistent) {
-						res += (res == string.Empty ? "" : " and ") + string.Format(CultureInfo.InvariantCulture, "{0}.[{2}] = {1}.[{2}]", leftAlias, rightAlias, subMember.MappingField);
+						res += (res == string.Empty ? "" : " and ") + string.Format(CultureInfo.InvariantCulture, "{0}.[{3}{2}] = {1}.[{2}]", leftAlias, rightAlias, subMember.MappingField, leftMember.ReferenceType != null ? leftMember.MappingField : string.Empty);
 					}
 				}
 				return res;
