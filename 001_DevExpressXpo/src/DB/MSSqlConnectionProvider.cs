@@ -322,10 +322,10 @@ namespace DevExpress.Xpo.DB {
 			return GetScalar(new Query(textSql, new ParameterCollection(parameters)));
 		}
 		protected override string GetSafeDBObjectName(string name) {
-			// Names longer than 256 characters are cut to their first 256 characters, so two long
-			// names that share those characters end up as the same object name.
-			if(name.Length > 256)
-				return name.Substring(0, 256);
+			// Names longer than the server's 128 characters are cut to their first 128 characters,
+			// so two long names that share those characters end up as the same object name.
+			if(name.Length > 128)
+				return name.Substring(0, 128);
 			return name;
 		}
 
@@ -644,6 +644,11 @@ namespace DevExpress.Xpo.Exceptions {
 		}
 		public string PropertyPath { get { return propertyPath; } }
 		public string ObjectType { get { return objectType; } }
+		public override void GetObjectData(System.Runtime.Serialization.SerializationInfo info, System.Runtime.Serialization.StreamingContext context) {
+			base.GetObjectData(info, context);
+			info.AddValue("PropertyPath", propertyPath);
+			info.AddValue("ObjectType", objectType);
+		}
 	}
 	
 	[Serializable]
@@ -657,6 +662,10 @@ namespace DevExpress.Xpo.Exceptions {
 			propertyType = objtype;
 		}
 		public Type PropertyType { get { return propertyType; } }
+		public override void GetObjectData(System.Runtime.Serialization.SerializationInfo info, System.Runtime.Serialization.StreamingContext context) {
+			base.GetObjectData(info, context);
+			info.AddValue("PropertyType", propertyType);
+		}
 	}
 	
 	[Serializable]

@@ -112,7 +112,7 @@ namespace DevExpress.Xpo.Helpers {
 
 		public override void SetValue(object component, object value) { 
 			object obj = GetObject(component);
-			if(obj is XPCollection && ((XPCollection)obj).Count > 0) obj = ((XPCollection)obj)[0];
+			if(obj is XPCollection) obj = ((XPCollection)obj).Count > 0 ? ((XPCollection)obj)[0] : null;
 			if(obj == null) return;
    			targetMember.SetValue((IXPSimpleObject)obj,value); 
 			// The change is reported on the root component, not on the object at the end of the
