@@ -47,6 +47,18 @@ namespace DevExpress.XtraGrid.Menu {
 			xPMenu = new XtraGridGroupPanelMenu(this.manager);
 			xCMenu = new XtraGridColumnMenu(this.manager);
 		}
+
+		protected override void Dispose(bool disposing) {
+			if(disposing) {
+				GridControl = null;
+				xFMenu.Dispose();
+				xPMenu.Dispose();
+				xCMenu.Dispose();
+				manager.Dispose();
+				imageList.Dispose();
+			}
+			base.Dispose(disposing);
+		}
 		
 		/// <summary>
 		/// Appends every image from the named resource strip, so the indexes of later strips follow
