@@ -349,6 +349,9 @@ Public Class BookingDialog
 
         'CLEAR OUT THE COMBOBOX
         Me.cmbTime.Properties.Items.Clear()
+        ' The time and tables chosen from the old list go with it.
+        Me.cmbTime.Text = String.Empty
+        Me.UltraTree1.Nodes.Clear()
         If Me.Day.IsOpen Then
             Me.panelInfo.Visible = False
 
@@ -423,9 +426,10 @@ Public Class BookingDialog
                             Dim currentTableSlot As TableSlot
                             currentTableSlot = currentTimeSlot.TableSlots(tableSlotItem.Table.Oid.ToString)
 
-                            ' Only the first slot in the window whose booking includes this
-                            ' table sets bookedString. Later matches never overwrite it.
-                            If Not currentTableSlot.Booking Is Nothing And bookedString = String.Empty Then
+                            ' Only the first slot in the window whose booking, other than this
+                            ' dialog's own, includes this table sets bookedString. Later matches
+                            ' never overwrite it.
+                            If Not currentTableSlot.Booking Is Nothing And currentTableSlot.Booking IsNot Me.Booking And bookedString = String.Empty Then
                                 'if the booking is NOT nothing and the bookedString is not yet set
                                 'look to see if THIS tableslot is one of the ones the currenttableslot is
 
@@ -678,7 +682,9 @@ Public Class BookingDialog
             End With
 
         Catch ex As Exception
+            ' A failed save leaves the dialog open, so the caller never takes the booking as saved.
             MsgBox(ex.ToString)
+            Exit Sub
         End Try
 
 

@@ -546,6 +546,74 @@ Public Class BookingJobsTests
         Assert.Equal("The section 'Dining Room' is closed on " & day.ToLongDateString & ".", notice)
     End Sub
 
+    ''' <summary>
+    ''' A date changed to one on which the section is closed takes the time and tables chosen
+    ''' before with it: Save and Close then asks for a time and stores nothing.
+    ''' </summary>
+    <Fact()> Public Sub DateChangedToAClosedDayDropsTheChosenTimeAndTables()
+        Dim day As New Date(2031, 6, 16)
+        Dim holiday As New HolidaySchedule
+        holiday.Name = "Private party"
+        holiday.Date = day
+        holiday.IsOpen = False
+        section.HolidaySchedule.Add(holiday)
+        holiday.Save()
+        Dim dlg As New BookingDialog
+        dlg.Show()
+        PickGuest(dlg, guest)
+        PickSection(dlg, section)
+        dlg.DateEdit1.DateTime = day.AddDays(1)
+        PickTime(dlg, New TimeSpan(19, 0, 0))
+        TableNode(dlg, "10").CheckedState = CheckState.Checked
+        dlg.DateEdit1.DateTime = day
+        Dim caption As Func(Of String) = Answer("OK")
+        Tool(dlg, "Save")
+        Dim b As Booking = dlg.Booking
+        Dim tables As Integer = dlg.UltraTree1.Nodes.Count
+        dlg.Close()
+        section.HolidaySchedule.Remove(holiday)
+        holiday.Delete()
+        Rethrow()
+        Assert.Equal("Pelvanix Concept", caption())
+        Assert.True(b.Session.IsNewObject(b))
+        Assert.Equal(0, tables)
+    End Sub
+
+    ''' <summary>
+    ''' A booking moved to an earlier time whose window reaches its own slot finds its table free,
+    ''' not booked by itself.
+    ''' </summary>
+    <Fact()> Public Sub BookingMovedEarlierFindsItsOwnTableFree()
+        Dim b As Booking = Book(New Date(2031, 6, 23), New TimeSpan(19, 0, 0), "Booked", Nothing, "10")
+        Dim dlg As New BookingDialog(b)
+        dlg.Show()
+        PickTime(dlg, New TimeSpan(18, 0, 0))
+        Dim ten As Infragistics.Win.UltraWinTree.UltraTreeNode = TableNode(dlg, "10")
+        Dim state As String = ten.Override.NodeStyle.ToString & " " & ten.Text.Substring(0, ten.Text.IndexOf(")") + 1)
+        dlg.Close()
+        Assert.Equal("CheckBox 10 (4-Top)", state)
+    End Sub
+
+    ''' <summary>
+    ''' A save that fails, here on a booking another user changed meanwhile, shows the error and
+    ''' leaves the dialog open, not OK.
+    ''' </summary>
+    <Fact()> Public Sub FailedSaveLeavesTheDialogOpen()
+        Dim b As Booking = Book(New Date(2031, 6, 30), New TimeSpan(19, 0, 0), "Booked")
+        Dim dlg As New BookingDialog(b)
+        dlg.Show()
+        Dim elsewhere As Booking = Stored(b)
+        elsewhere.Note = "Changed at the front desk"
+        elsewhere.Save()
+        Dim caption As Func(Of String) = Answer("OK")
+        Tool(dlg, "Save")
+        Dim result As DialogResult = dlg.DialogResult
+        dlg.Close()
+        Rethrow()
+        Assert.NotNull(caption())
+        Assert.NotEqual(DialogResult.OK, result)
+    End Sub
+
     <Fact()> Public Sub PrintInTheMultiDayViewGroupsByDate()
         Dim ex As BookingExplorer = Explorer()
         Dim day As New Date(2031, 5, 26)
