@@ -363,13 +363,13 @@ Public Class Settings
 
 
     Private Sub btnOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOk.Click
-        ' Setting DialogResult closes the modal form; if saving throws, it closes with Cancel,
-        ' shows no message and does not reload the locations.
+        ' Setting DialogResult closes the modal form; if saving throws, the error is shown and the
+        ' dialog stays open with the edits, to be saved again or cancelled.
         Try
             Repository.SaveLocations()
             Me.DialogResult = Windows.Forms.DialogResult.OK
-        Catch
-            Me.DialogResult = Windows.Forms.DialogResult.Cancel
+        Catch ex As Exception
+            MsgBox(ex.ToString)
         End Try
     End Sub
 

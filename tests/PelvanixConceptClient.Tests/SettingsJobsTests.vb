@@ -419,6 +419,24 @@ Public Class SettingsJobsTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' OK whose save fails, here on an outlet another user renamed meanwhile, shows the error and
+    ''' leaves the dialog open with the edits.
+    ''' </summary>
+    <Fact()> Public Sub FailedSaveIsShownAndTheDialogStaysOpen()
+        Using settings As Settings = OpenSettings()
+            Dim elsewhere As New DevExpress.Xpo.Session
+            elsewhere.ConnectionString = connection
+            Dim outlet As Outlet = CType(elsewhere.GetObjectByKey(GetType(Outlet), FindOutlet("My Restaurant").OID), Outlet)
+            outlet.Name = "Renamed elsewhere"
+            outlet.Save()
+            Answer("OK")
+            settings.btnOk.PerformClick()
+            Assert.NotNull(lastBox)
+            Assert.Equal(DialogResult.None, settings.DialogResult)
+        End Using
+    End Sub
+
     <Fact()> Public Sub CancelForgetsAddedLocationAndRemovedSection()
         Using settings As Settings = OpenSettings()
             settings.btnLocationAdd.PerformClick()
