@@ -78,17 +78,18 @@ Partial Public Class GuestExplorer
 
                     ' The Telephone column shows DefaultTelephoneString, but the filter runs on
                     ' the DefaultTelephone.PhoneNumber path. Typing 555 gives
-                    ' [DefaultTelephone.PhoneNumber] LIKE '555*'.
+                    ' [DefaultTelephone.PhoneNumber] LIKE '555*'. Quotes in the text are doubled,
+                    ' so O'Neil stays one string literal: 'O''Neil*'.
                     If col.FieldName = "DefaultTelephoneString" Then
-                        fi = String.Format("[{0}] LIKE '{1}*'", "DefaultTelephone.PhoneNumber", Me.txtSearch.Text)
-                        ds = String.Format("[{0}] LIKE '{1}*'", "DefaultTelephone.PhoneNumber", Me.txtSearch.Text)
+                        fi = String.Format("[{0}] LIKE '{1}*'", "DefaultTelephone.PhoneNumber", Me.txtSearch.Text.Replace("'", "''"))
+                        ds = String.Format("[{0}] LIKE '{1}*'", "DefaultTelephone.PhoneNumber", Me.txtSearch.Text.Replace("'", "''"))
                         s = "DefaultTelephone.PhoneNumber"
                     Else
                         ' fi filters on the field name and ds is the text shown to the user. For
                         ' Member # with 12 typed, fi is [MemberNumber] LIKE '12*' and ds is
                         ' [Member #] LIKE '12*'. Both are prefix matches.
-                        fi = String.Format("[{0}] LIKE '{1}*'", col.FieldName, Me.txtSearch.Text)
-                        ds = String.Format("[{0}] LIKE '{1}*'", col.Caption, Me.txtSearch.Text)
+                        fi = String.Format("[{0}] LIKE '{1}*'", col.FieldName, Me.txtSearch.Text.Replace("'", "''"))
+                        ds = String.Format("[{0}] LIKE '{1}*'", col.Caption, Me.txtSearch.Text.Replace("'", "''"))
                         s = col.FieldName
                     End If
 
@@ -267,7 +268,7 @@ Partial Public Class GuestExplorer
 
         Dim frmNewGuest As New Guests.Forms.Profile()
         If frmNewGuest.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-            Me.GridView1.SelectRow(Repository.GuestCollection.IndexOf(frmNewGuest.Guest))
+            Me.GridView1.SelectRow(Me.GridView1.LocateByValue(0, Me.gcId, frmNewGuest.Guest.Oid))
 
             Me.GridView1.LayoutChanged()
         End If

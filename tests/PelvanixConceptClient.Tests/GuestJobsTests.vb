@@ -340,6 +340,20 @@ Public Class GuestJobsTests
     End Sub
 
     ''' <summary>
+    ''' A search text with an apostrophe, as in a surname like O'Neil, finds the name.
+    ''' </summary>
+    <Fact()> Public Sub LookupFindsANameWithAnApostrophe()
+        Dim guest As Pelvanix.Concept.Objects.Guests.Guest = NewGuest("Mary", "O'Lookup")
+        Dim explorer As GuestExplorer = Host(New GuestExplorer)
+        explorer.DoGuestLookup(Nothing, Nothing, EventArgs.Empty)
+        explorer.cmbSearchField.Text = "Last Name"
+        explorer.txtSearch.EditValue = "O'Look"
+        Dim found As Integer = Listed(guest)
+        explorer.DoGuestLookup(Nothing, Nothing, EventArgs.Empty)
+        Assert.Equal(1, found)
+    End Sub
+
+    ''' <summary>
     ''' After a lookup the grid focuses a guest it shows, also when a search before it (a name
     ''' typed while the lookup is on its first column, ID) showed none; Delete removes that guest.
     ''' </summary>
