@@ -34,14 +34,19 @@ Public Class LogActivity
     End Sub
 
     Private Sub btnLog_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLog.Click
+        ' An amount or points that are not a number are refused before anything changes.
+        If (txtAmountSpent.Text <> String.Empty AndAlso Not IsNumeric(txtAmountSpent.Text)) Or (txtPointsEarned.Text <> String.Empty AndAlso Not IsNumeric(txtPointsEarned.Text)) Then
+            MessageBox.Show("The amount spent and the points earned must be numbers.", "Pelvanix Concept", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Exit Sub
+        End If
         ActivityLog = New Activity
         With ActivityLog
             .Guest = MyGuest
             .Type = cmbActivityType.Text
             If Not (txtAmountSpent.Text.Equals(String.Empty)) Then
-                ' CSng throws on text that is not a number, and this runs before the Try below.
                 .AmountSpent = CSng(txtAmountSpent.Text)
-                ' The guest's total changes here, before any save is attempted.
+                ' The guest's total changes here, before any save is attempted; a failed save
+                ' takes it back.
                 MyGuest.AmountSpent += .AmountSpent
             End If
             .Comments = txtComments.Text
@@ -55,22 +60,27 @@ Public Class LogActivity
             .Server = txtServer.Text
             .StartTime = cmbStartTime.Text
             .Table = txtTable.Text
-            .FollowUpDate = dateFollowUp.EditValue
+            If chkFollowUpDate.CheckState = CheckState.Checked Then .FollowUpDate = dateFollowUp.EditValue
         End With
 
 
         Try
             MyGuest.ActivityCollection.Add(ActivityLog)
             ActivityLog.Save()
-            ' The guest is saved only when spending or points are positive; zero or negative
-            ' entries leave it unsaved.
-            If (ActivityLog.AmountSpent > 0) Or (ActivityLog.PointsEarned > 0) Then _
+            ' The guest is saved whenever spending or points change it, refunds too; zero entries
+            ' leave it unsaved.
+            If (ActivityLog.AmountSpent <> 0) Or (ActivityLog.PointsEarned <> 0) Then _
                 MyGuest.Save()
         Catch ex As Exception
             MsgBox("Error saving Guest Activity: " & ex.ToString)
+            ' The guest gets back its totals and activities, and the dialog stays open.
+            MyGuest.ActivityCollection.Remove(ActivityLog)
+            MyGuest.AmountSpent -= ActivityLog.AmountSpent
+            MyGuest.PointsBalance -= ActivityLog.PointsEarned
+            Exit Sub
         End Try
 
-        ' Set whether or not the save succeeded.
+        ' Reached only when the save succeeded.
         Me.DialogResult = DialogResult.OK
     End Sub
 

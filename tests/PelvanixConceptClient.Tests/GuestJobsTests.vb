@@ -481,6 +481,23 @@ Public Class GuestJobsTests
         Assert.Equal(1, g.ActivityCollection.Count)
     End Sub
 
+    ''' <summary>
+    ''' An amount that is not a number is refused with a message; the dialog stays open and logs
+    ''' nothing.
+    ''' </summary>
+    <Fact()> Public Sub LogActivityRefusesAnAmountThatIsNotANumber()
+        Dim guest As Pelvanix.Concept.Objects.Guests.Guest = NewGuest("Nina", "Numeral")
+        Dim log As New LogActivity(guest)
+        hosts.Add(log)
+        log.Show()
+        log.txtAmountSpent.Text = "ten"
+        Expect("MessageBoxForm", Sub(f) ClickButton(f, "OK"))
+        log.btnLog.PerformClick()
+        AssertAnswered()
+        Assert.Equal(DialogResult.None, log.DialogResult)
+        Assert.Equal(0, guest.ActivityCollection.Count)
+    End Sub
+
 #End Region
 
 #Region " Socket "

@@ -31,6 +31,7 @@ Namespace Guests.Forms
             If form.ShowDialog(Me) = DialogResult.OK Then
                 DisplayActivityLog()
             End If
+            form.Dispose()
 
             Me.Cursor = Cursors.Default
 
@@ -167,6 +168,8 @@ Namespace Guests.Forms
                     If scale < 1 Then
 
                         thumb = image.GetThumbnailImage(image.Width * scale, image.Height * scale, Nothing, IntPtr.Zero)
+                        ' The thumbnail is a copy; the file-backed original is let go at once.
+                        image.Dispose()
 
                     Else
 
