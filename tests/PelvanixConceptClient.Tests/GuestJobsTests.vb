@@ -498,6 +498,18 @@ Public Class GuestJobsTests
         Assert.Equal(0, guest.ActivityCollection.Count)
     End Sub
 
+    ''' <summary>
+    ''' The card number check (Luhn) doubles every second digit from the right: valid numbers of
+    ''' 16 and of 15 digits pass.
+    ''' </summary>
+    <Fact()> Public Sub CardCheckPassesValidNumbersOfEitherLength()
+        Dim check As Reflection.MethodInfo = GetType(Guests.Forms.Profile).GetMethod("ValidateCC", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Using profile As New Guests.Forms.Profile
+            Assert.True(check.Invoke(profile, New Object() {"4111111111111111"}))
+            Assert.True(check.Invoke(profile, New Object() {"378282246310005"}))
+        End Using
+    End Sub
+
 #End Region
 
 #Region " Socket "

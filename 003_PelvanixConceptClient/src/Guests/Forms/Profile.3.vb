@@ -451,7 +451,7 @@ Partial Public Class Profile
         Dim _current As Address
         For Each _current In Guest.AddressCollection
             If _current.Label = CurrentAddress Then
-                If Not value.ToString.Equals(_current.ToString) Then ' has changed - validate record
+                If Not value.ToString.Equals(_current.ToString) And value.ToString.Trim <> String.Empty Then ' has changed - validate record, unless cleared to remove it
                     ValidateAddress(value)
                 End If
                 _address = _current
@@ -702,14 +702,15 @@ Partial Public Class Profile
         Dim evenSumTempRight As String
         Dim evenSum As Integer = 0
         Dim lTotal As Integer
-        'Position toggle: 1 = odd place, 0 = even place
-        Dim num As Integer = 1
+        'Position toggle: 1 = added as is, 0 = doubled. Doubling starts with the second digit
+        'from the right, so an even-length number doubles its first digit.
+        Dim num As Integer = creditNo.Length Mod 2
         oddSum = 0
         Dim c As Char
         Dim arrDigit As Char() = creditNo.ToCharArray()
-        ' Positions alternate from the first character: the first is added as is, the second
-        ' doubled, and so on. A non-digit character makes Integer.Parse throw. An empty string
-        ' gives a total of 0 and returns True.
+        ' Positions alternate from the first character: for 16 digits the first is doubled, the
+        ' second added as is, and so on. A non-digit character makes Integer.Parse throw. An
+        ' empty string gives a total of 0 and returns True.
         For Each c In arrDigit
             Select Case num
                 Case 1
