@@ -362,7 +362,7 @@ Public Class BookingExplorer
             Me.CurrentSection = CType(CType(sender, DevExpress.XtraBars.BarEditItem).EditValue, Objects.Mapping.IMappingLocation)
             LoadReservations()
         Catch ex As Exception
-
+            MessageBox.Show(ex.ToString)
         End Try
         Me.Cursor = Windows.Forms.Cursors.Default
     End Sub

@@ -43,6 +43,7 @@ Public Class HomePage
         Dim m As New Guests.Forms.Profile
         ' Passing Me as owner keeps the dialog above the home page.
         m.ShowDialog(Me)
+        m.Dispose()
         System.Windows.Forms.Cursor.Current = Windows.Forms.Cursors.Default
     End Sub
     Public Sub DoNewBooking(ByVal key As Object, ByVal sender As Object, ByVal e As System.EventArgs)
@@ -50,6 +51,7 @@ Public Class HomePage
         Dim m As New BookingDialog
 
         m.ShowDialog(Me)
+        m.Dispose()
         System.Windows.Forms.Cursor.Current = Windows.Forms.Cursors.Default
     End Sub
     Private Sub HomePage_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

@@ -65,6 +65,7 @@ Public Class SectionSettings
            If (System.Windows.Forms.DialogResult.OK = Holiday_.ShowDialog(Me)) Then
                Section.HolidaySchedule.Add(Holiday)
            End If
+           Holiday_.Dispose()
        End Sub
 
        Private Sub lnkRemoveHoliday_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkRemoveHoliday.LinkClicked
@@ -90,6 +91,7 @@ Public Class SectionSettings
                Dim Holiday As HolidaySchedule = CType(GridView1.GetRow(GridView1.FocusedRowHandle), HolidaySchedule)
                Dim dialog As New HolidayDialog(Holiday)
                dialog.ShowDialog(Me)
+               dialog.Dispose()
                ' The dialog edits the focused object in place, so the grid is refreshed whatever
                ' the dialog returns.
                gridHolidaySchedule.RefreshDataSource()
@@ -127,6 +129,7 @@ Public Class SectionSettings
            Item.Tag = Table
            lvTables.Items.Add(Item)
        End If
+       EditTable_.Dispose()
    End Sub
 
    Private Sub btnTableProperties_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTableProperties.Click
@@ -153,6 +156,7 @@ Public Class SectionSettings
                .Tag = Table
            End With
        End If
+       EditTable_.Dispose()
    End Sub
 
    Private Sub btnRemoveTable_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemoveTable.Click
