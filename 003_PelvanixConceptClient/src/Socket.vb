@@ -21,6 +21,8 @@ Public Class StateObject
     Public buffer(BufferSize) As Byte
     ' Received data string.
     Public sb As New StringBuilder
+    ' Keeps a UTF-8 character whose bytes span two reads.
+    Public decoder As Decoder = Encoding.UTF8.GetDecoder
 End Class
 
 
@@ -103,31 +105,35 @@ Public Class AsynchronousSocketListener
         Dim state As StateObject = CType(ar.AsyncState, StateObject)
         Dim handler As Socket = state.workSocket
 
+        Try
+            ' Read data from the client socket. 
+            Dim bytesRead As Integer = handler.EndReceive(ar)
 
-        ' Read data from the client socket. 
-        Dim bytesRead As Integer = handler.EndReceive(ar)
+            If bytesRead > 0 Then
+                ' There  might be more data, so store the data received so far.
+                Dim chars(StateObject.BufferSize) As Char
+                state.sb.Append(chars, 0, state.decoder.GetChars(state.buffer, 0, bytesRead, chars, 0))
+                content = state.sb.ToString
+                If (content.IndexOf("<EOF>") > -1) Then
+                    ProcessCall(handler, content)
 
-        If bytesRead > 0 Then
-            ' There  might be more data, so store the data received so far.
-            state.sb.Append(Encoding.ASCII.GetString(state.buffer, 0, bytesRead))
-            content = state.sb.ToString
-            If (content.IndexOf("<EOF>") > -1) Then
-                ProcessCall(handler, content)
-
+                Else
+                    ' Not all data received. Get more.
+                    handler.BeginReceive(state.buffer, 0, StateObject.BufferSize, 0, _
+                    New AsyncCallback(AddressOf ReadCallback), state)
+                End If
             Else
-                ' Not all data received. Get more.
-                handler.BeginReceive(state.buffer, 0, StateObject.BufferSize, 0, _
-                New AsyncCallback(AddressOf ReadCallback), state)
-            End If
-        Else
-            ProcessCall(handler, content)
+                ProcessCall(handler, state.sb.ToString)
 
-        End If
+            End If
+        Catch e As Exception
+            Console.WriteLine(e.ToString)
+        End Try
     End Sub 'ReadCallback
 
     Private Shared Sub Send(ByVal handler As Socket, ByVal data As String)
-        ' Convert the string data to byte data using ASCII encoding.
-        Dim byteData As Byte() = Encoding.ASCII.GetBytes(data)
+        ' Convert the string data to byte data using UTF-8 encoding.
+        Dim byteData As Byte() = Encoding.UTF8.GetBytes(data)
 
         ' Begin sending the data to the remote device.
         handler.BeginSend(byteData, 0, byteData.Length, 0, _

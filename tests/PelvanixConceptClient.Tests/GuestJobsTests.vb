@@ -171,9 +171,9 @@ Public Class GuestJobsTests
                     Threading.Thread.Sleep(100)
                 End Try
             Next
-            Dim bytes As Byte() = Text.Encoding.ASCII.GetBytes(request & "<EOF>")
+            Dim bytes As Byte() = Text.Encoding.UTF8.GetBytes(request & "<EOF>")
             client.GetStream().Write(bytes, 0, bytes.Length)
-            Return New IO.StreamReader(client.GetStream(), Text.Encoding.ASCII).ReadToEnd()
+            Return New IO.StreamReader(client.GetStream(), Text.Encoding.UTF8).ReadToEnd()
         End Using
     End Function
 
@@ -547,6 +547,19 @@ Public Class GuestJobsTests
     <Fact()> Public Sub SocketAnswersAnythingElseWithAnError()
         Assert.Equal("<MSG>Error!</MSG>", Ask("<FUNCTION>GuestDelete<PARAMS>x</PARAMS>"))
         Assert.Equal("<MSG>Error!</MSG>", Ask("<FUNCTION>GuestDetail<PARAMS>not a key</PARAMS>"))
+    End Sub
+
+    ''' <summary>
+    ''' Accented text is stored and answered as sent, also where a character spans two reads.
+    ''' </summary>
+    <Fact()> Public Sub SocketKeepsAccentedText()
+        Dim guest As Pelvanix.Concept.Objects.Guests.Guest = NewGuest("Renée", "Sockaccent")
+        Dim note As String = "Crème " & New String("é"c, 600)
+        Assert.Equal("<MSG>OK</MSG>", Ask("<FUNCTION>SaveGuest<PARAMS><Guest><OID>" & guest.Oid.ToString() & "</OID><Notes>" & note & "</Notes></Guest></PARAMS>"))
+        Assert.Equal(note, Stored(guest.Oid).Note)
+        Dim reply As New Xml.XmlDocument
+        reply.LoadXml(Ask("<FUNCTION>GuestDetail<PARAMS>" & guest.Oid.ToString() & "</PARAMS>"))
+        Assert.Equal("Renée", reply.SelectSingleNode("/Guest/FirstName").InnerText)
     End Sub
 
 #End Region
