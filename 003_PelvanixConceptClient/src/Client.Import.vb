@@ -128,9 +128,10 @@ Public Class Import
     Private Sub ImportData()
         Me.ImportGuests()
         Me.ImportReservations()
-        ' Cancel becomes Close and sets DialogResult to Cancel when clicked.
-        btnCancel.Text = "Close"
-        btnCancel.Enabled = True
+        ' Cancel becomes Close and sets DialogResult to Cancel when clicked. The controls belong to
+        ' the UI thread, so this thread changes them through Invoke.
+        Me.Invoke(New MethodInvoker(Sub() btnCancel.Text = "Close"))
+        Me.Invoke(New MethodInvoker(Sub() btnCancel.Enabled = True))
 
     End Sub
 #End Region
@@ -144,8 +145,8 @@ Public Class Import
             iCount += 1
             ' "/" divides as Double before the value is stored in Position. For example, guest 3
             ' of 8 gives 37.5.
-            ProgressBar1.Position = (iCount / dsReservationPro.Tables("Guests").Rows.Count) * 100
-            lblStatus.Text = String.Format("Status: Importing Guest {0} of {1} ({2}% Complete)", iCount, dsReservationPro.Tables("Guests").Rows.Count, ProgressBar1.Position)
+            Me.Invoke(New MethodInvoker(Sub() ProgressBar1.Position = (iCount / dsReservationPro.Tables("Guests").Rows.Count) * 100))
+            Me.Invoke(New MethodInvoker(Sub() lblStatus.Text = String.Format("Status: Importing Guest {0} of {1} ({2}% Complete)", iCount, dsReservationPro.Tables("Guests").Rows.Count, ProgressBar1.Position)))
             Try
                 ConvertGuest(dr)
             Catch ex As Exception
@@ -236,7 +237,8 @@ Public Class Import
         End With
 
         g.Save()
-        Repository.GuestCollection.Add(g)
+        ' The Guest Explorer's grid shows this collection, so it is changed on the UI thread.
+        Me.Invoke(New MethodInvoker(Sub() Repository.GuestCollection.Add(g)))
         ' ConvertReservation finds each guest through this old ID to new Oid map, so all guests
         ' must be imported before any reservation. Hashtable.Add throws on a duplicate old ID. By
         ' then the guest is already saved.
@@ -252,8 +254,8 @@ Public Class Import
 
         For Each dr As DataRow In dsReservationPro.Tables("Reservations").Rows
             iCount += 1
-            ProgressBar1.Position = (iCount / dsReservationPro.Tables("Reservations").Rows.Count) * 100
-            lblStatus.Text = String.Format("Status: Importing Reservation {0} of {1} ({2}% Complete)", iCount, dsReservationPro.Tables("Reservations").Rows.Count, ProgressBar1.Position)
+            Me.Invoke(New MethodInvoker(Sub() ProgressBar1.Position = (iCount / dsReservationPro.Tables("Reservations").Rows.Count) * 100))
+            Me.Invoke(New MethodInvoker(Sub() lblStatus.Text = String.Format("Status: Importing Reservation {0} of {1} ({2}% Complete)", iCount, dsReservationPro.Tables("Reservations").Rows.Count, ProgressBar1.Position)))
             Try
                 ConvertReservation(dr)
             Catch ex As Exception

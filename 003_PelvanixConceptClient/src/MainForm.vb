@@ -147,6 +147,12 @@ Public Class MainForm
 #Region " ShowImportDialog() "
 
     Private Sub ShowImportDialog()
+        ' Started on its own thread by tbBtnImportAddressBook_ItemClick: the dialog and its owner
+        ' belong to the UI thread, so it is made and shown there.
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New MethodInvoker(AddressOf ShowImportDialog))
+            Return
+        End If
         Dim frmImport As New Import(Me)
         frmImport.ShowDialog(Me)
     End Sub

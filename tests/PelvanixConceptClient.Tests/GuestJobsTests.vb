@@ -564,4 +564,73 @@ Public Class GuestJobsTests
 
 #End Region
 
+#Region " ReservationPro import "
+
+    ''' <summary>
+    ''' File > Import > ReservationPro Database... opens the import wizard on the main window's thread.
+    ''' </summary>
+    <Fact()> Public Sub ImportWizardOpensOnTheMainWindowsThread()
+        Dim shell As MainForm = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(MainForm)), MainForm)
+        GC.SuppressFinalize(shell)
+        GetType(Form).GetConstructor(Type.EmptyTypes).Invoke(shell, Nothing)
+        shell.Show()
+        Dim onMainThread As Boolean? = Nothing
+        Expect("Import", Sub(f)
+                             onMainThread = Not f.InvokeRequired
+                             f.BeginInvoke(New MethodInvoker(AddressOf f.Close))
+                         End Sub)
+        GetType(MainForm).GetMethod("tbBtnImportAddressBook_ItemClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(shell, New Object() {Nothing, Nothing})
+        Dim until As Date = Date.Now.AddSeconds(10)
+        While Not onMainThread.HasValue AndAlso Date.Now < until
+            Application.DoEvents()
+        End While
+        shell.Hide()
+        Assert.True(onMainThread)
+    End Sub
+
+    ''' <summary>
+    ''' The wizard's import thread, on a ReservationPro database of one guest, imports the guest and
+    ''' shows its progress and the Close button with the check .NET makes under a debugger turned on.
+    ''' </summary>
+    <Fact()> Public Sub ImportThreadShowsItsProgressThroughTheWizardsThread()
+        Dim import As New Import(Nothing)
+        hosts.Add(import)
+        import.Show()
+        Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim data As DataSet = GetType(Import).GetField("dsReservationPro", flags).GetValue(import)
+        Dim guests As DataTable = data.Tables.Add("Guests")
+        For Each column As String In New String() {"ID", "LastName", "FirstName", "AreaCode", "Telephone", "Email", "HomeAddress1", "City", "State", "Country", "Zip", "Additional Note"}
+            guests.Columns.Add(column)
+        Next
+        guests.Rows.Add(1, "Wizardimport", "Ida")
+        data.Tables.Add("Reservations")
+        Dim failure As Exception = Nothing
+        Dim worker As New Threading.Thread(Sub()
+                                               Try
+                                                   GetType(Import).GetMethod("ImportData", flags).Invoke(import, Nothing)
+                                               Catch ex As Exception
+                                                   failure = ex
+                                               End Try
+                                           End Sub)
+        Control.CheckForIllegalCrossThreadCalls = True
+        Try
+            worker.Start()
+            While worker.IsAlive
+                Application.DoEvents()
+            End While
+        Finally
+            Control.CheckForIllegalCrossThreadCalls = False
+        End Try
+        Assert.Null(failure)
+        Assert.Equal("Close", import.btnCancel.Text)
+        Assert.Equal("Status: Importing Guest 1 of 1 (100% Complete)", import.lblStatus.Text)
+        Dim listed As Integer
+        For Each g As Pelvanix.Concept.Objects.Guests.Guest In Repository.GuestCollection
+            If g.LastName = "Wizardimport" Then listed += 1
+        Next
+        Assert.Equal(1, listed)
+    End Sub
+
+#End Region
+
 End Class
