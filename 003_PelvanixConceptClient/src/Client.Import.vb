@@ -36,16 +36,17 @@ Public Class Import
 
 #Region "Access Database"
     Private Sub GetReservationProDatabase(ByVal value As String)
+        Dim cn As OleDbConnection = Nothing
         Try
-            ' These tables are added on every call. A second call on the same form fails because
-            ' the tables already exist.
+            ' These tables are added on every call, so those of an earlier failed call on the same
+            ' form are dropped first.
+            dsReservationPro.Tables.Clear()
             dsReservationPro.Tables.Add("Guests")
             dsReservationPro.Tables.Add("Reservations")
 
 
             Dim cnString As String
             cnString = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & value & ";"
-            Dim cn As OleDbConnection
             cn = New OleDbConnection(cnString)
             cn.Open()
 
@@ -62,6 +63,8 @@ Public Class Import
             cn.Close()
         Catch ex As Exception
             Throw ex
+        Finally
+            If Not cn Is Nothing Then cn.Close()
         End Try
     End Sub
 
@@ -153,6 +156,7 @@ Public Class Import
                 ' A failed guest is skipped and is not in GuidXref, so its reservations find no
                 ' guest.
                 Debug.WriteLine(String.Format("Could not import Guest {0}", iCount))
+                MsgBox(ex.ToString)
             End Try
         Next
     End Sub
@@ -168,7 +172,7 @@ Public Class Import
                 .FirstName = dr.Item("FirstName")
                 .DisplayAs = dr.Item("LastName") & ", " & dr.Item("FirstName")
             Else
-                .DisplayAs = dr.Item("LastName")
+                .DisplayAs = dr.Item("LastName").ToString
             End If
 
             Dim strPhone As String

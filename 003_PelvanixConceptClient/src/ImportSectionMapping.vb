@@ -43,10 +43,11 @@ Public Class ImportSectionMapping
     End Sub
 
     Private Sub GetReservationProSections()
+        Dim myConn As OleDbConnection = Nothing
         Try
             dsReservationPro = New DataSet()
 
-            Dim myConn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & Me.Filename & ";")
+            myConn = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & Me.Filename & ";")
             myConn.Open()
 
             Dim da As New OleDbDataAdapter("SELECT DISTINCT [Section] From [Reservations];", myConn)
@@ -56,6 +57,8 @@ Public Class ImportSectionMapping
             myConn.Close()
         Catch ex As Exception
             Throw ex
+        Finally
+            If Not myConn Is Nothing Then myConn.Close()
         End Try
 
     End Sub
