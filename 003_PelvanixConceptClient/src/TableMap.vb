@@ -28,7 +28,7 @@ Public Class TableMap
             reader.Close()
             LoadTreeview()
 
-            DisplaySection(Locations(0).Outlets(0).Sections(0))
+            DisplaySection(Locations.GetByIndex(0).OutletCollection.Object(0).SectionCollection.Object(0))
         Catch ex As Exception
             MsgBox(ex.ToString())
         End Try
@@ -43,7 +43,7 @@ Public Class TableMap
 
         For ctrLoc = 0 To Locations.Count - 1
 
-            Dim Myloc As Mapping.Location = CType(Locations(ctrLoc), Mapping.Location)
+            Dim Myloc As Mapping.Location = CType(Locations.GetByIndex(ctrLoc), Mapping.Location)
             Dim MylocNode As New TreeNode(Myloc.Name)
 
             MylocNode.Tag = Myloc
