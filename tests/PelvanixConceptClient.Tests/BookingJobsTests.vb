@@ -217,6 +217,19 @@ Public Class BookingJobsTests
         Return CType(fresh.GetObjectByKey(GetType(Booking), b.Oid), Booking)
     End Function
 
+    ''' <summary>
+    ''' A closing holiday of the test's section on the given day, stored.
+    ''' </summary>
+    Private Shared Function ClosingHoliday(ByVal name As String, ByVal day As Date) As HolidaySchedule
+        Dim holiday As New HolidaySchedule
+        holiday.Name = name
+        holiday.Date = day
+        holiday.IsOpen = False
+        section.HolidaySchedule.Add(holiday)
+        holiday.Save()
+        Return holiday
+    End Function
+
     Private Shared Function OneDay(ByVal ex As BookingExplorer, ByVal day As Date) As List(Of Booking)
         Command("BookingSingleDayView")
         SetEdit("BookingDate", day)
@@ -524,12 +537,7 @@ Public Class BookingJobsTests
     ''' </summary>
     <Fact()> Public Sub HolidayClosesTheSectionsDay()
         Dim day As New Date(2031, 6, 2)
-        Dim holiday As New HolidaySchedule
-        holiday.Name = "Closed for repairs"
-        holiday.Date = day
-        holiday.IsOpen = False
-        section.HolidaySchedule.Add(holiday)
-        holiday.Save()
+        Dim holiday As HolidaySchedule = ClosingHoliday("Closed for repairs", day)
         Dim dlg As New BookingDialog
         dlg.Show()
         PickSection(dlg, section)
@@ -552,12 +560,7 @@ Public Class BookingJobsTests
     ''' </summary>
     <Fact()> Public Sub DateChangedToAClosedDayDropsTheChosenTimeAndTables()
         Dim day As New Date(2031, 6, 16)
-        Dim holiday As New HolidaySchedule
-        holiday.Name = "Private party"
-        holiday.Date = day
-        holiday.IsOpen = False
-        section.HolidaySchedule.Add(holiday)
-        holiday.Save()
+        Dim holiday As HolidaySchedule = ClosingHoliday("Private party", day)
         Dim dlg As New BookingDialog
         dlg.Show()
         PickGuest(dlg, guest)
