@@ -75,21 +75,22 @@ Partial Public Class GuestExplorer
                     Dim ds As String
                     Dim fi As String
                     Dim s As String
+                    Dim searchText As String = Me.txtSearch.Text.Replace("'", "''")
 
                     ' The Telephone column shows DefaultTelephoneString, but the filter runs on
                     ' the DefaultTelephone.PhoneNumber path. Typing 555 gives
                     ' [DefaultTelephone.PhoneNumber] LIKE '555*'. Quotes in the text are doubled,
                     ' so O'Neil stays one string literal: 'O''Neil*'.
                     If col.FieldName = "DefaultTelephoneString" Then
-                        fi = String.Format("[{0}] LIKE '{1}*'", "DefaultTelephone.PhoneNumber", Me.txtSearch.Text.Replace("'", "''"))
-                        ds = String.Format("[{0}] LIKE '{1}*'", "DefaultTelephone.PhoneNumber", Me.txtSearch.Text.Replace("'", "''"))
+                        fi = String.Format("[{0}] LIKE '{1}*'", "DefaultTelephone.PhoneNumber", searchText)
+                        ds = String.Format("[{0}] LIKE '{1}*'", "DefaultTelephone.PhoneNumber", searchText)
                         s = "DefaultTelephone.PhoneNumber"
                     Else
                         ' fi filters on the field name and ds is the text shown to the user. For
                         ' Member # with 12 typed, fi is [MemberNumber] LIKE '12*' and ds is
                         ' [Member #] LIKE '12*'. Both are prefix matches.
-                        fi = String.Format("[{0}] LIKE '{1}*'", col.FieldName, Me.txtSearch.Text.Replace("'", "''"))
-                        ds = String.Format("[{0}] LIKE '{1}*'", col.Caption, Me.txtSearch.Text.Replace("'", "''"))
+                        fi = String.Format("[{0}] LIKE '{1}*'", col.FieldName, searchText)
+                        ds = String.Format("[{0}] LIKE '{1}*'", col.Caption, searchText)
                         s = col.FieldName
                     End If
 
