@@ -133,8 +133,10 @@ Public Class Import
         Me.ImportReservations()
         ' Cancel becomes Close and sets DialogResult to Cancel when clicked. The controls belong to
         ' the UI thread, so this thread changes them through Invoke.
-        Me.Invoke(New MethodInvoker(Sub() btnCancel.Text = "Close"))
-        Me.Invoke(New MethodInvoker(Sub() btnCancel.Enabled = True))
+        Me.Invoke(New MethodInvoker(Sub()
+                                        btnCancel.Text = "Close"
+                                        btnCancel.Enabled = True
+                                    End Sub))
 
     End Sub
 #End Region
@@ -148,8 +150,10 @@ Public Class Import
             iCount += 1
             ' "/" divides as Double before the value is stored in Position. For example, guest 3
             ' of 8 gives 37.5.
-            Me.Invoke(New MethodInvoker(Sub() ProgressBar1.Position = (iCount / dsReservationPro.Tables("Guests").Rows.Count) * 100))
-            Me.Invoke(New MethodInvoker(Sub() lblStatus.Text = String.Format("Status: Importing Guest {0} of {1} ({2}% Complete)", iCount, dsReservationPro.Tables("Guests").Rows.Count, ProgressBar1.Position)))
+            Me.Invoke(New MethodInvoker(Sub()
+                                            ProgressBar1.Position = (iCount / dsReservationPro.Tables("Guests").Rows.Count) * 100
+                                            lblStatus.Text = String.Format("Status: Importing Guest {0} of {1} ({2}% Complete)", iCount, dsReservationPro.Tables("Guests").Rows.Count, ProgressBar1.Position)
+                                        End Sub))
             Try
                 ConvertGuest(dr)
             Catch ex As Exception
@@ -258,8 +262,10 @@ Public Class Import
 
         For Each dr As DataRow In dsReservationPro.Tables("Reservations").Rows
             iCount += 1
-            Me.Invoke(New MethodInvoker(Sub() ProgressBar1.Position = (iCount / dsReservationPro.Tables("Reservations").Rows.Count) * 100))
-            Me.Invoke(New MethodInvoker(Sub() lblStatus.Text = String.Format("Status: Importing Reservation {0} of {1} ({2}% Complete)", iCount, dsReservationPro.Tables("Reservations").Rows.Count, ProgressBar1.Position)))
+            Me.Invoke(New MethodInvoker(Sub()
+                                            ProgressBar1.Position = (iCount / dsReservationPro.Tables("Reservations").Rows.Count) * 100
+                                            lblStatus.Text = String.Format("Status: Importing Reservation {0} of {1} ({2}% Complete)", iCount, dsReservationPro.Tables("Reservations").Rows.Count, ProgressBar1.Position)
+                                        End Sub))
             Try
                 ConvertReservation(dr)
             Catch ex As Exception
