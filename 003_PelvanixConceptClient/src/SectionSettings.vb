@@ -61,11 +61,11 @@ Public Class SectionSettings
 #Region "Holiday Schedule"
        Private Sub lnkAddHoliday_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkAddHoliday.LinkClicked
            Dim Holiday As HolidaySchedule
-           Dim Holiday_ As New HolidayDialog(Holiday)
-           If (System.Windows.Forms.DialogResult.OK = Holiday_.ShowDialog(Me)) Then
+           Dim dialog As New HolidayDialog(Holiday)
+           If (System.Windows.Forms.DialogResult.OK = dialog.ShowDialog(Me)) Then
                Section.HolidaySchedule.Add(Holiday)
            End If
-           Holiday_.Dispose()
+           dialog.Dispose()
        End Sub
 
        Private Sub lnkRemoveHoliday_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkRemoveHoliday.LinkClicked
@@ -118,8 +118,8 @@ Public Class SectionSettings
        Table.Name = "New Table"
        ' Each new table gets a fresh Guid as its Oid before the edit dialog sees it.
        Table.Oid = Guid.NewGuid()
-       Dim EditTable_ As New TableEdit(Table)
-       If EditTable_.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
+       Dim dialog As New TableEdit(Table)
+       If dialog.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
            ' The table joins the section and the list only on OK. Otherwise the new object is
            ' dropped.
            Section.TableCollection.Add(Table)
@@ -129,7 +129,7 @@ Public Class SectionSettings
            Item.Tag = Table
            lvTables.Items.Add(Item)
        End If
-       EditTable_.Dispose()
+       dialog.Dispose()
    End Sub
 
    Private Sub btnTableProperties_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTableProperties.Click
@@ -145,8 +145,8 @@ Public Class SectionSettings
    ''' </summary>
    Public Sub EditTable()
        Dim Table As Table = lvTables.SelectedItems.Item(0).Tag
-       Dim EditTable_ As New TableEdit(Table)
-       If EditTable_.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
+       Dim dialog As New TableEdit(Table)
+       If dialog.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
            With lvTables.SelectedItems.Item(0)
                ' Sub-item order must match the columns (Table, Size, Note) and the order used in
                ' Load and add.
@@ -156,7 +156,7 @@ Public Class SectionSettings
                .Tag = Table
            End With
        End If
-       EditTable_.Dispose()
+       dialog.Dispose()
    End Sub
 
    Private Sub btnRemoveTable_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemoveTable.Click

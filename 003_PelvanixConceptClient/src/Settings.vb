@@ -324,9 +324,9 @@ Public Class Settings
         End Try
 
         Me.Cursor = Cursors.WaitCursor
-        Dim settinsg As New OutletSettings
-        settinsg.Outlet = cOutlet
-        settinsg.ShowDialog(Me)
+        Dim dialog As New OutletSettings
+        dialog.Outlet = cOutlet
+        dialog.ShowDialog(Me)
 
         ' The name is copied back whatever the dialog returned, since the dialog may have renamed
         ' the outlet.

@@ -10,21 +10,21 @@ Module Start
     ''' Exceptions that escape Application.Run end the program here, and it is not restarted.
     ''' </summary>
     <STAThread()> Public Sub Main()
-        Dim sp As MainForm = New MainForm
+        Dim frmMain As MainForm = New MainForm
         ' An exception of the message loop leaves Application.Run for the Catch below.
         AddHandler Application.ThreadException, AddressOf RethrowThreadException
         Try
-            Application.Run(sp)
+            Application.Run(frmMain)
         Catch ex As Exception
             ' Nested Try so that a failure closing the splash or exporting settings still reaches
             ' the error dialog.
             Try
-                sp.splash.Close()
+                frmMain.splash.Close()
                 ' This path must match the one deleted in OnUnhandledError.
-                sp.ExportConfigurationSettings(Path.GetTempPath() & "\Concept Configuration Settings.xml")
+                frmMain.ExportConfigurationSettings(Path.GetTempPath() & "\Concept Configuration Settings.xml")
             Catch
             End Try
-            Start.OnUnhandledError(sp, ex)
+            Start.OnUnhandledError(frmMain, ex)
         End Try
     End Sub
     ''' <summary>
