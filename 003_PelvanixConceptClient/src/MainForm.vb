@@ -412,7 +412,7 @@ Public Class MainForm
 
             ' The listener runs on its own thread so StartListening does not block the UI thread.
             ' MainForm_Closing aborts it.
-            ServerThread = New System.Threading.Thread(AddressOf Me.LoadData)
+            ServerThread = New System.Threading.Thread(AddressOf Me.StartListening)
             ServerThread.Start()
 
             'Add Booking Types Buttons
@@ -428,7 +428,7 @@ Public Class MainForm
         End If
     End Sub
 
-    Public Sub LoadData()
+    Public Sub StartListening()
         AsynchronousSocketListener.StartListening()
     End Sub
 
