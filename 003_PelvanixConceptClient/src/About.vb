@@ -8,7 +8,7 @@ Public Class About
 
         'Add any initialization after the InitializeComponent() call
         Me.lblEdition.Text = "Pelvanix Concept " + MainForm.License.Type
-        Me.lblVersion.Text = "Version: " + Application.ProductVersion.ToString
+        Me.lblVersion.Text = "Version: " + Application.ProductVersion
         Me.lblRegisteredTo.Text = "Registered To: " + MainForm.License.User
         Me.lblLicense.Text = "License Type: " + MainForm.License.Type
 

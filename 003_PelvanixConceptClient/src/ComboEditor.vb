@@ -17,7 +17,7 @@ Class StatusComboItem
     End Sub
     Sub New(ByVal description As String, ByVal statusCode As Integer)
         Me.Value = description
-        Statuscodevalue = statusCode
+        StatusCodeValue = statusCode
     End Sub
     Public StatusCodeValue As Integer
 End Class

@@ -440,7 +440,7 @@ Public Class MainForm
     Private Sub NavBarControl1_LinkClicked(ByVal sender As System.Object, ByVal e As DevExpress.XtraNavBar.NavBarLinkEventArgs) Handles NavBarControl1.LinkClicked
         Cursor.Current = Cursors.WaitCursor
         ' Tag holds the ModuleInfo stored by RegisterModules.
-        ModuleInfoCollection.ShowModule(CType(CType(e.Link.Item, DevExpress.XtraNavBar.NavElement).Tag, ModuleInfo), pnlWorkingArea)
+        ModuleInfoCollection.ShowModule(CType(e.Link.Item.Tag, ModuleInfo), pnlWorkingArea)
         Cursor.Current = Cursors.Default
     End Sub
 

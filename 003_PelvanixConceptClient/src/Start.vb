@@ -50,14 +50,6 @@ Module Start
             End Try
 
             Try
-            Catch
-            End Try
-
-            Try
-            Catch
-            End Try
-
-            Try
                 ' The exported settings file is removed only when a report was chosen, and is left
                 ' in the temp folder otherwise.
                 File.Delete(Path.GetTempPath() & "\Concept Configuration Settings.xml")
