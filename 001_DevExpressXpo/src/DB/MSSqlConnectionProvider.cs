@@ -504,13 +504,13 @@ namespace DevExpress.Xpo.DB {
 			// Classes that share a TableName are merged into one DBTable, and each class adds its
 			// own columns and keys to it.
 			HybridDictionary tables = new HybridDictionary();
-			foreach(XPClassInfo mi in typesList) {
-				DBTable table = (DBTable)tables[mi.TableName];
+			foreach(XPClassInfo classInfo in typesList) {
+				DBTable table = (DBTable)tables[classInfo.TableName];
 				if(table == null) {
-					table = new DBTable(mi.TableName);
+					table = new DBTable(classInfo.TableName);
 					tables.Add(table.Name, table);
 				}
-				table.ProcessClassInfo(mi);
+				table.ProcessClassInfo(classInfo);
 			}
 			return tables.Values;
 		}
@@ -548,11 +548,11 @@ namespace DevExpress.Xpo.DB {
 		public ICollection Columns { get { return columns; } }
 		public StringCollection ColumnsNames {
 			get {
-				StringCollection inced = new StringCollection();
+				StringCollection names = new StringCollection();
 				foreach(DBColumn column in Columns) {
-					inced.Add(column.Name);
+					names.Add(column.Name);
 				}
-				return inced;
+				return names;
 			}
 		}
 		protected DBTableMultiColumnGadget(DBTable table, ICollection columns) {

@@ -351,7 +351,7 @@ namespace DevExpress.Xpo.Generators {
 			if (left is PropertyAlias) {
 				leftalias = (PropertyAlias)(left);
 			}
-			string alias2 = "";
+			string valueList = "";
 			string element;
 			foreach (object arg in values) {
 				PropertyAlias rightAlias = arg is PropertyAlias ? (PropertyAlias)arg : leftalias;
@@ -362,16 +362,16 @@ namespace DevExpress.Xpo.Generators {
 					for (int i = 0; i < leftalias.SubMembers.Count; i++) {
 						element += (element == string.Empty ? "" : " and ") + string.Format(CultureInfo.InvariantCulture, "{0} = {1}", GetParameter(left, leftalias[i], leftalias.Member), GetParameter(arg, rightAlias[i], rightAlias.Member));
 					}
-					alias2 += string.Format(CultureInfo.InvariantCulture, "{1}({0})", element, alias2 == string.Empty ? "" : " or ");
+					valueList += string.Format(CultureInfo.InvariantCulture, "{1}({0})", element, valueList == string.Empty ? "" : " or ");
 				}
 				else {
-					alias2 += string.Format(CultureInfo.InvariantCulture, "{1}{0}", GetParameter(arg, rightAlias[0], rightAlias.Member), alias2 == string.Empty ? "" : ",");
+					valueList += string.Format(CultureInfo.InvariantCulture, "{1}{0}", GetParameter(arg, rightAlias[0], rightAlias.Member), valueList == string.Empty ? "" : ",");
 				}
 			}
 			if (leftalias.SubMembers.Count > 1) {
-				return string.Format(CultureInfo.InvariantCulture, "({0})", alias2);
+				return string.Format(CultureInfo.InvariantCulture, "({0})", valueList);
 			}
-			return string.Format(CultureInfo.InvariantCulture, "{0} in ({1})", GetParameter(left, leftalias[0], leftalias.Member), alias2);
+			return string.Format(CultureInfo.InvariantCulture, "{0} in ({1})", GetParameter(left, leftalias[0], leftalias.Member), valueList);
 		}
 		bool forceLeftJoin = false;
 		object ICriteriaProcessor.ProcessOperator(InOperator theOperator) {

@@ -94,12 +94,12 @@ namespace DevExpress.Xpo.Helpers {
 				kind = LikeKind.Empty;
 			return new string(p, 0, j);
 		}
-		private bool Like(object obj2, object obj1) {
-			if(obj2 == null || obj1 == null || !(obj1 is string))
+		private bool Like(object value, object pattern) {
+			if(value == null || pattern == null || !(pattern is string))
 				return false;
-			string theRight = AnalyzePattern((string)obj1);
+			string theRight = AnalyzePattern((string)pattern);
 			// Trailing spaces are trimmed from the value, so "ab  " matches the pattern "ab".
-			string s1 = obj2.ToString().TrimEnd(' ');
+			string s1 = value.ToString().TrimEnd(' ');
 			
 			switch(kind) {
 				case LikeKind.Left:

@@ -70,21 +70,21 @@ namespace DevExpress.Xpo.Metadata.Helpers {
 			string[] pathParts = path.Split('.');
 			// The loop also stops early if currentClass becomes null, which only happens after the
 			// last part, since non-reference members in the middle throw.
-			for(int names = 0; names < pathParts.Length && currentClass != null; ++names) {
-				XPMemberInfo mi = currentClass.GetMember(pathParts[names]);
+			for(int i = 0; i < pathParts.Length && currentClass != null; ++i) {
+				XPMemberInfo mi = currentClass.GetMember(pathParts[i]);
 				// A struct member is addressed by joined names, so "Address.City" on one class is
 				// looked up as a single member and one step is consumed.
-				while(mi != null && mi.IsStruct && names < pathParts.Length - 1) {
-					++names;
-					mi = currentClass.GetMember(mi.Name + '.' + pathParts[names]);
+				while(mi != null && mi.IsStruct && i < pathParts.Length - 1) {
+					++i;
+					mi = currentClass.GetMember(mi.Name + '.' + pathParts[i]);
 				}
-				if(mi == null) throw new DevExpress.Xpo.Exceptions.InvalidPropertyPathException(Res.GetString("MetaData_IncorrectPathMemberNotExists", classInfo.FullName,path,currentClass.FullName,pathParts[names]), classInfo.FullName, path);
+				if(mi == null) throw new DevExpress.Xpo.Exceptions.InvalidPropertyPathException(Res.GetString("MetaData_IncorrectPathMemberNotExists", classInfo.FullName,path,currentClass.FullName,pathParts[i]), classInfo.FullName, path);
 				if(!addNonPersistent && !mi.IsPersistent && !mi.IsCollection)
 					throw new DevExpress.Xpo.Exceptions.InvalidPropertyPathException(Res.GetString("MetaData_IncorrectPathNonPersistentMember", classInfo.FullName, path, currentClass.FullName, mi.Name), classInfo.FullName, path);
 				Add(mi);
 				// Every part but the last must point to another class, or the rest of the path has
 				// nothing to resolve against.
-				if(names < pathParts.Length - 1 && mi.ReferenceType == null)
+				if(i < pathParts.Length - 1 && mi.ReferenceType == null)
 					throw new DevExpress.Xpo.Exceptions.InvalidPropertyPathException(Res.GetString("MetaData_IncorrectPathNonReferenceMember", classInfo.FullName, path, currentClass.FullName, mi.Name), classInfo.FullName, path);
 				currentClass = mi.ReferenceType;
 			}
@@ -112,9 +112,9 @@ namespace DevExpress.Xpo.Metadata.Helpers {
 		/// classInfo.
 		/// </summary>
 		public MemberPathCollection(XPClassInfo classInfo, string pathes) {
-			string[] pathes2 = pathes.Split(';');
-			for(int names = 0; names < pathes2.Length; ++names) {
-				Add(new MemberInfoCollection(classInfo, pathes2[names]));
+			string[] paths = pathes.Split(';');
+			for(int i = 0; i < paths.Length; ++i) {
+				Add(new MemberInfoCollection(classInfo, paths[i]));
 			}
 		}
 	}
