@@ -102,8 +102,7 @@ namespace DevExpress.Xpo.DB {
 						// database exists. The same connection object then stays open on that
 						// server for the version query.
 						helper.RemovePartByName("initial catalog");
-						string connStr = helper.GetConnectionString();
-						conn.ConnectionString = connStr;
+						conn.ConnectionString = helper.GetConnectionString();
 						conn.Open();
 						using(IDbCommand cmdDbCreate = conn.CreateCommand()) {
 							// A "]" is doubled so the name stays inside the bracketed identifier.
@@ -474,10 +473,9 @@ namespace DevExpress.Xpo.DB {
 				}
 			}
 			if(classInfo.ClassType == typeof(XPObjectType)) {
-				string columnName = "ObjectTypesUniquer_UQ";
 				// The unique constraint assumes a "TypeName" column was already added while the
 				// persistent properties were processed.
-				AddUnique(new DBUnique(this, columnName, new object[] { GetColumn("TypeName") }));
+				AddUnique(new DBUnique(this, "ObjectTypesUniquer_UQ", new object[] { GetColumn("TypeName") }));
 			}
 		}
 		bool ForeignKeyAlreadyIncluded(DBForeignKey fk) {

@@ -338,8 +338,7 @@ namespace DevExpress.Xpo.Generators {
 				else return param;
 			}
 			if (param is Parameter) {
-				ConstParameter constParam = new ConstParameter(mr.Member, ((Parameter)param).Value, targetMember);
-				parameters.Add(constParam);
+				parameters.Add(new ConstParameter(mr.Member, ((Parameter)param).Value, targetMember));
 				return "?";
 			}
 			return string.Format(CultureInfo.InvariantCulture, "{0}.[{1}]", ((PropertyAlias)param).Node.Alias, mr.MappingField);

@@ -89,8 +89,8 @@ namespace DevExpress.Xpo.Helpers {
 			int result=0;
 			int i;
 			for(i = 0; i < sortColumnsCount; i++) {
-				object value1 = (object)vs1[i];
-				object value2 = (object)vs2[i];
+				object value1 = vs1[i];
+				object value2 = vs2[i];
 				if ((value1 is IComparable) || (value2 is IComparable)) {
 					if((value1 is string) || (value2 is string)) {
 						result = String.Compare((string)value1, (string)value2, !caseSensitive);
