@@ -473,7 +473,7 @@ Public Class BookingDialog
                         'Not booked
                         node.Override.NodeStyle = Infragistics.Win.UltraWinTree.NodeStyle.CheckBox
                         node.Override.ReserveImageSpace = Infragistics.Win.DefaultableBoolean.True
-                        node.Override.NodeAppearance.Image = ImageList1.Images(&H0)
+                        node.Override.NodeAppearance.Image = ImageList1.Images(0)
                         ' For example "T4 (6-Top) " followed by a tab and the table note.
                         ' Image 0 marks a table that can be checked.
                         Dim noteString As String = String.Format("{0} ({1}-Top) {2}", tableSlotItem.Table.Name, tableSlotItem.Table.Capacity, ControlChars.Tab & tableSlotItem.Table.Note)
@@ -483,7 +483,7 @@ Public Class BookingDialog
                         node.Override.NodeStyle = Infragistics.Win.UltraWinTree.NodeStyle.Standard
                         node.Override.ReserveCheckBoxSpace = Infragistics.Win.DefaultableBoolean.True
                         'Note: This gives false value, the booking may not be current
-                        node.Override.NodeAppearance.Image = ImageList1.Images(&H2)
+                        node.Override.NodeAppearance.Image = ImageList1.Images(2)
                         Dim noteString As String = String.Format("{0} ({1}-Top - {2}) {3}", tableSlotItem.Table.Name, tableSlotItem.Table.Capacity, "Booked at " & bookedString, ControlChars.Tab & tableSlotItem.Table.Note)
                         node.Text = noteString
                     ElseIf tableSlotItem.Booking Is Me.Booking Then
@@ -492,7 +492,7 @@ Public Class BookingDialog
                         node.Override.NodeStyle = Infragistics.Win.UltraWinTree.NodeStyle.CheckBox
                         node.CheckedState = CheckState.Checked
                         node.Override.ReserveImageSpace = Infragistics.Win.DefaultableBoolean.True
-                        node.Override.NodeAppearance.Image = ImageList1.Images(&H0)
+                        node.Override.NodeAppearance.Image = ImageList1.Images(0)
                         Dim noteString As String = String.Format("{0} ({1}-Top - {2}) {3}", tableSlotItem.Table.Name, tableSlotItem.Table.Capacity, "Current Booking", ControlChars.Tab & tableSlotItem.Table.Note)
                         node.Text = noteString
                     Else
@@ -501,7 +501,7 @@ Public Class BookingDialog
                         node.Override.NodeStyle = Infragistics.Win.UltraWinTree.NodeStyle.Standard
                         node.Override.ReserveCheckBoxSpace = Infragistics.Win.DefaultableBoolean.True
                         node.Text &= " Booked until " & tableSlotItem.Booking.Time.AddMinutes(tableSlotItem.Booking.TurnMinutes).ToShortTimeString
-                        node.Override.NodeAppearance.Image = ImageList1.Images(&H1)
+                        node.Override.NodeAppearance.Image = ImageList1.Images(1)
                         ' The end time is the other booking's start plus its turn minutes:
                         ' 18:00 plus 90 gives 7:30 PM. This assignment replaces the text built
                         ' just above.
