@@ -67,7 +67,7 @@ Partial Public Class GuestExplorer
     Private Sub txtSearch_EditValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSearch.EditValueChanged
         Cursor = Cursors.WaitCursor
         'find the column
-        For Each col As GridColumn In CType(GridView1.Columns, System.Collections.CollectionBase)
+        For Each col As GridColumn In GridView1.Columns
             ' The column is found by its caption, matched against the combo text. The combo is
             ' filled from these same captions, so renaming a caption stays consistent.
             If col.Caption = cmbSearchField.Text Then
@@ -110,7 +110,7 @@ Partial Public Class GuestExplorer
         Cursor = Cursors.Default
     End Sub
     Public Sub FillcmbSearchField()
-        For Each col As GridColumn In CType(GridView1.Columns, System.Collections.CollectionBase)
+        For Each col As GridColumn In GridView1.Columns
             Me.cmbSearchField.Properties.Items.Add(col.Caption)
         Next
         ' Index 0 is the first column added to GridView1, gcId, so the combo starts on "ID".
@@ -139,7 +139,7 @@ Partial Public Class GuestExplorer
         End If
         Dim fi As String
         Dim d As Date = Me.dateSearch.DateTime
-        For Each col As GridColumn In CType(GridView1.Columns, System.Collections.CollectionBase)
+        For Each col As GridColumn In GridView1.Columns
             If col.Caption = Me.cmbSearchInDates.EditValue Then
                 If Me.chkSearchDateIgnoreYear.CheckState = CheckState.Checked Then
                     'show all guests where the date specified matches to the Month and Day only
@@ -169,7 +169,7 @@ Partial Public Class GuestExplorer
             Dim df As Date = Me.dateSearchFrom.DateTime
             Dim dt As Date = Me.dateSearchTo.DateTime
 
-            For Each col As GridColumn In CType(GridView1.Columns, System.Collections.CollectionBase)
+            For Each col As GridColumn In GridView1.Columns
                 If col.Caption = Me.cmbSearchInDates.EditValue Then
 
                     If Me.chkDateRangeIgnoreYear.CheckState = CheckState.Checked Then
@@ -328,12 +328,12 @@ Partial Public Class GuestExplorer
     Private Sub PrintableComponentLink1_CreatePageHeaderArea(ByVal sender As Object, ByVal e As DevExpress.XtraPrinting.CreateAreaEventArgs) Handles PrintableComponentLink1.CreatePageHeaderArea
         Dim graph As DevExpress.XtraPrinting.BrickGraphics = e.Graph
         Dim brick As DevExpress.XtraPrinting.PageInfoBrick
-        Dim Top As String = "Guest Report"
+        Dim title As String = "Guest Report"
 
         ' In VB a string compared with > String.Empty is true only when non-empty, so the title
         ' gets the filter in brackets only when one is set.
         If GridView1.RowFilter > String.Empty Then
-            Top &= " [" & GridView1.RowFilter & "]"
+            title &= " [" & GridView1.RowFilter & "]"
         End If
 
         ' MarginalHeader puts these bricks in the page header, so they repeat on every page.
@@ -344,7 +344,7 @@ Partial Public Class GuestExplorer
 
         'Title
         graph.Font = New Font(graph.DefaultFont, FontStyle.Bold)
-        brick = graph.DrawPageInfo(PageInfo.None, Top, Color.Black, r, BorderSide.None)
+        brick = graph.DrawPageInfo(PageInfo.None, title, Color.Black, r, BorderSide.None)
         brick.Alignment = BrickAlignment.Center
 
 
