@@ -303,15 +303,15 @@ Partial Public Class Profile
 
         cmbNameDisplayAs.Properties.Items.Clear()
 
-        Dim _lastname As String
         Dim _firstname As String
-        Dim _numeric As Integer
+        Dim _lastname As String
+        Dim _lastSpace As Integer
         If Len(txtFullName.Text) > 0 Then
-            _numeric = InStrRev(txtFullName.Text, " ")
-            If _numeric > 0 Then
-                _firstname = Mid(txtFullName.Text, CInt(_numeric + 1))
-                _lastname = Strings.Left(txtFullName.Text, CInt(_numeric - 1))
-                cmbNameDisplayAs.Properties.Items.Add(_firstname & ", " & _lastname)
+            _lastSpace = InStrRev(txtFullName.Text, " ")
+            If _lastSpace > 0 Then
+                _lastname = Mid(txtFullName.Text, _lastSpace + 1)
+                _firstname = Strings.Left(txtFullName.Text, _lastSpace - 1)
+                cmbNameDisplayAs.Properties.Items.Add(_lastname & ", " & _firstname)
             End If
             cmbNameDisplayAs.Properties.Items.Add(txtFullName.Text)
             cmbNameDisplayAs.SelectedIndex = 0
@@ -319,8 +319,8 @@ Partial Public Class Profile
 
         ' The guest's own full name, as shown on opening or after CheckName, keeps its name parts.
         If txtFullName.Text = Guest.FullName Then Exit Sub
-        Guest.FirstName = _lastname
-        Guest.LastName = _firstname
+        Guest.FirstName = _firstname
+        Guest.LastName = _lastname
 
     End Sub
 
@@ -704,7 +704,7 @@ Partial Public Class Profile
         Dim lTotal As Integer
         'Position toggle: 1 = added as is, 0 = doubled. Doubling starts with the second digit
         'from the right, so an even-length number doubles its first digit.
-        Dim num As Integer = creditNo.Length Mod 2
+        Dim position As Integer = creditNo.Length Mod 2
         oddSum = 0
         Dim c As Char
         Dim arrDigit As Char() = creditNo.ToCharArray()
@@ -712,11 +712,11 @@ Partial Public Class Profile
         ' second added as is, and so on. A non-digit character makes Integer.Parse throw. An
         ' empty string gives a total of 0 and returns True.
         For Each c In arrDigit
-            Select Case num
+            Select Case position
                 Case 1
                     'Add numbers on odd place to odd sum
                     oddSum += Integer.Parse(c.ToString())
-                    num = 0
+                    position = 0
                 Case 0
                     'Double numbers on even place and add their digits to even sum
                     ws1 = Integer.Parse(c.ToString())
@@ -728,21 +728,21 @@ Partial Public Class Profile
                         evenSumTempLeft = lTotal.ToString().Substring(0, 1)
                         evenSumTempRight = lTotal.ToString().Substring(1, 1)
                         evenSum = evenSum + (Convert.ToInt32(evenSumTempLeft) + Convert.ToInt32(evenSumTempRight))
-                        num = 1
+                        position = 1
                     Else
                         evenSum = evenSum + (ws1 + ws1)
-                        num = 1
+                        position = 1
                     End If
             End Select
         Next
-        Dim first As Boolean = False
+        Dim valid As Boolean = False
         'Add oddSum and evenSum
         If ((oddSum + evenSum) Mod 10) = 0 Then
-            first = True
+            valid = True
         Else
-            first = False
+            valid = False
         End If
-        Return first
+        Return valid
     End Function
 
     ''' <summary>
