@@ -48,27 +48,27 @@ Public Class BookingExplorer
 
     Private Sub gridBookings_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles gridBookings.DoubleClick
         Me.Cursor = Cursors.WaitCursor
-        Dim hint As DevExpress.XtraGrid.Views.Grid.ViewInfo.GridHitInfo
+        Dim hitInfo As DevExpress.XtraGrid.Views.Grid.ViewInfo.GridHitInfo
         Try
             ' gridBookings fills this control at (0, 0), so this control's client coordinates
             ' equal the grid's.
-            hint = GridView1.CalcHitInfo(Me.PointToClient(MousePosition))
-            If hint.InRow And hint.RowHandle > -1 Then
-                ' This opens the first selected row, not hint.RowHandle.
+            hitInfo = GridView1.CalcHitInfo(Me.PointToClient(MousePosition))
+            If hitInfo.InRow And hitInfo.RowHandle > -1 Then
+                ' This opens the first selected row, not hitInfo.RowHandle.
                 Dim row As Integer = GridView1.GetSelectedRows(0)
-                Dim val As Objects.Bookings.Booking = CType(GridView1.GetRow(row), Objects.Bookings.Booking)
-                Dim newres As New BookingDialog(val)
-                Dim result As DialogResult = newres.ShowDialog(Me)
+                Dim booking As Objects.Bookings.Booking = CType(GridView1.GetRow(row), Objects.Bookings.Booking)
+                Dim dialog As New BookingDialog(booking)
+                Dim result As DialogResult = dialog.ShowDialog(Me)
                 If result = DialogResult.OK Then
                     Try
                         ' The lookup exists only for its exception. A Collection throws on a
                         ' missing key, so a booking whose edited status is hidden is dropped from
                         ' the grid's list.
-                        Dim rstatus As Objects.Bookings.BookingStatus = CType(colBookingStatus(newres.Booking.Status.Oid.ToString), Objects.Bookings.BookingStatus)
+                        Dim rstatus As Objects.Bookings.BookingStatus = CType(colBookingStatus(dialog.Booking.Status.Oid.ToString), Objects.Bookings.BookingStatus)
                         ' A booking deleted in the dialog leaves the list too.
-                        If newres.Booking.IsDeleted Then colReservations.Remove(newres.Booking)
+                        If dialog.Booking.IsDeleted Then colReservations.Remove(dialog.Booking)
                     Catch
-                        colReservations.Remove(newres.Booking)
+                        colReservations.Remove(dialog.Booking)
                     End Try
                     GridView1.LayoutChanged()
                 End If
@@ -114,12 +114,12 @@ Public Class BookingExplorer
     End Sub
 
     Sub ShowColumnCustomization()
-        Dim form As New System.Windows.Forms.Label
-        form.Dock = DockStyle.Top
-        form.Text = "Drag a column header to show or hide that column"
-        form.BackColor = SystemColors.ControlDark
-        form.TextAlign = ContentAlignment.MiddleLeft
-        form.Height = 35
+        Dim labelDragMessage As New System.Windows.Forms.Label
+        labelDragMessage.Dock = DockStyle.Top
+        labelDragMessage.Text = "Drag a column header to show or hide that column"
+        labelDragMessage.BackColor = SystemColors.ControlDark
+        labelDragMessage.TextAlign = ContentAlignment.MiddleLeft
+        labelDragMessage.Height = 35
         ' CustomizationForm is only available after ColumnsCustomization has run, so the label is
         ' added afterwards.
         GridView1.ColumnsCustomization()
@@ -132,7 +132,7 @@ Public Class BookingExplorer
             ' coordinates.
             .Location = gridBookings.PointToScreen(New Point(gridBookings.Width - .Width, gridBookings.Height - .Height))
         End With
-        GridView1.CustomizationForm.Controls.Add(form)
+        GridView1.CustomizationForm.Controls.Add(labelDragMessage)
     End Sub
 
     Private Sub tbBtnColumnCustomization_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
