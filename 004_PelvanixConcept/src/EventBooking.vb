@@ -6,7 +6,7 @@ Public Class EventBooking
     <Association("GuestEventBookings")> Public Guest As Objects.Guests.Guest
     <Association("EventBookings")> Public [Event] As [Event]
 
-    <Size(-1)> Public Note As String
+    <Size(SizeAttribute.Unlimited)> Public Note As String
     Public Size As Integer
     Public Status As EventBookingStatus
 End Class

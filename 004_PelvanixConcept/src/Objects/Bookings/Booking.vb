@@ -38,13 +38,13 @@ Namespace Objects.Bookings
 
         Public Size As Integer
         ''' <summary>
-        ''' Size(-1) maps the column to unlimited length instead of XPO's default string size.
+        ''' SizeAttribute.Unlimited maps the column to unlimited length, not XPO's default size.
         ''' </summary>
-        <Size(-1)> Public Note As String
+        <Size(SizeAttribute.Unlimited)> Public Note As String
         Private Created_ As DateTime
         Public TakenBy As String
-        <Size(-1)> Public UserField1 As String
-        <Size(-1)> Public UserField2 As String
+        <Size(SizeAttribute.Unlimited)> Public UserField1 As String
+        <Size(SizeAttribute.Unlimited)> Public UserField2 As String
 
         Public Status As BookingStatus
         Public TurnMinutes As Integer

@@ -18,13 +18,13 @@ Namespace Objects.Guests
         Public PointsBalance As Integer 'doesn't need to be in a membership object ==> Can be summed from the Points collection 	
         Public PointsTotal As Integer 'doesn't need to be in a membership object ==> can be summed from the Points collection 	
         Public SpouseName As String
-        <Size(-1)> Public Note As String
+        <Size(SizeAttribute.Unlimited)> Public Note As String
         Public Photo As Byte()
         Public MemberSince As Date
         Private persistentID_ As Guid
         <Persistent("LastVisit")> Private LastVisitCore As Date
         'should be added to the member object
-        <Size(-1)> Public Children As String
+        <Size(SizeAttribute.Unlimited)> Public Children As String
 
         <Persistent("DefaultAddress"), ExplicitLoading(1)> Public DefaultAddress As Address
         <Persistent("DefaultTelephone"), ExplicitLoading(1)> Public DefaultTelephone As Telephone

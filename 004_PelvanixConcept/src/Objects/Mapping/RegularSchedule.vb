@@ -65,9 +65,9 @@ Namespace Objects.Mapping
         End Property
 
         ''' <summary>
-        ''' A size of -1 makes XPO store Note without a length limit.
+        ''' SizeAttribute.Unlimited makes XPO store Note without a length limit.
         ''' </summary>
-        <SizeAttribute(-1)> _
+        <SizeAttribute(SizeAttribute.Unlimited)> _
         Public Note As String
 
         ''' <summary>
@@ -212,7 +212,7 @@ Namespace Objects.Mapping
 
 
         Public Sequence As Integer
-        <SizeAttribute(-1)> _
+        <SizeAttribute(SizeAttribute.Unlimited)> _
         Public Note As String
         <AssociationAttribute("SectionRegularSchedule")> _
         Public Section As Section
