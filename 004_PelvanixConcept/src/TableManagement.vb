@@ -111,7 +111,7 @@ Class DailyTableSheet
             For Each t As Table In currentSection.TableCollection
                 TimeSlots.Add(New TableSlot(t))
             Next
-            time = time.AddMinutes(15)
+            time = time.AddMinutes(interval)
         Loop Until time >= ClosingTime
     End Sub
     Private OpeningTime As DateTime
