@@ -196,27 +196,27 @@ Namespace Objects.Guests
             xmlNodeGot = doc.SelectSingleNode("//AmountSpent")
             If Not xmlNodeGot Is Nothing Then Me.AmountSpent = XmlConvert.ToDouble(xmlNodeGot.InnerText)
             xmlNodeGot = doc.SelectSingleNode("//PrefixName")
-            If Not xmlNodeGot Is Nothing Then Me.Title = CStr(xmlNodeGot.InnerText)
+            If Not xmlNodeGot Is Nothing Then Me.Title = xmlNodeGot.InnerText
             xmlNodeGot = doc.SelectSingleNode("//FirstName")
-            If Not xmlNodeGot Is Nothing Then Me.FirstName = CStr(xmlNodeGot.InnerText)
+            If Not xmlNodeGot Is Nothing Then Me.FirstName = xmlNodeGot.InnerText
             xmlNodeGot = doc.SelectSingleNode("//MiddleName")
-            If Not xmlNodeGot Is Nothing Then Me.MiddleName = CStr(xmlNodeGot.InnerText)
+            If Not xmlNodeGot Is Nothing Then Me.MiddleName = xmlNodeGot.InnerText
             xmlNodeGot = doc.SelectSingleNode("//LastName")
-            If Not xmlNodeGot Is Nothing Then Me.LastName = CStr(xmlNodeGot.InnerText)
+            If Not xmlNodeGot Is Nothing Then Me.LastName = xmlNodeGot.InnerText
             xmlNodeGot = doc.SelectSingleNode("//SuffixName")
-            If Not xmlNodeGot Is Nothing Then Me.Suffix = CStr(xmlNodeGot.InnerText)
+            If Not xmlNodeGot Is Nothing Then Me.Suffix = xmlNodeGot.InnerText
             xmlNodeGot = doc.SelectSingleNode("//DisplayAsName")
-            If Not xmlNodeGot Is Nothing Then Me.DisplayAs = CStr(xmlNodeGot.InnerText)
+            If Not xmlNodeGot Is Nothing Then Me.DisplayAs = xmlNodeGot.InnerText
             xmlNodeGot = doc.SelectSingleNode("//Company")
-            If Not xmlNodeGot Is Nothing Then Me.Company = CStr(xmlNodeGot.InnerText)
+            If Not xmlNodeGot Is Nothing Then Me.Company = xmlNodeGot.InnerText
             xmlNodeGot = doc.SelectSingleNode("//JobTitle")
-            If Not xmlNodeGot Is Nothing Then Me.JobTitle = CStr(xmlNodeGot.InnerText)
+            If Not xmlNodeGot Is Nothing Then Me.JobTitle = xmlNodeGot.InnerText
             xmlNodeGot = doc.SelectSingleNode("//Notes")
-            If Not xmlNodeGot Is Nothing Then Me.Note = CStr(xmlNodeGot.InnerText)
+            If Not xmlNodeGot Is Nothing Then Me.Note = xmlNodeGot.InnerText
             xmlNodeGot = doc.SelectSingleNode("//SpouseName")
-            If Not xmlNodeGot Is Nothing Then Me.SpouseName = CStr(xmlNodeGot.InnerText)
+            If Not xmlNodeGot Is Nothing Then Me.SpouseName = xmlNodeGot.InnerText
             xmlNodeGot = doc.SelectSingleNode("//Children")
-            If Not xmlNodeGot Is Nothing Then Me.Children = CStr(xmlNodeGot.InnerText)
+            If Not xmlNodeGot Is Nothing Then Me.Children = xmlNodeGot.InnerText
         End Sub
 
         Public Function ToXml() As String
