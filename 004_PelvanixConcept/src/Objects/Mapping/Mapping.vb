@@ -577,23 +577,23 @@ Namespace Objects.Mapping
             Dim doc As New Xml.XmlDocument
             doc.XmlResolver = Nothing
             doc.LoadXml(value)
-            Dim outletNode As Xml.XmlNode = doc.ChildNodes(0) 'select the location node.
-            Dim node As Xml.XmlNode = outletNode.SelectSingleNode("OID")
+            Dim locationNode As Xml.XmlNode = doc.ChildNodes(0) 'select the location node.
+            Dim node As Xml.XmlNode = locationNode.SelectSingleNode("OID")
             If node IsNot Nothing Then Me.OID = New Guid(node.InnerText)
-            node = outletNode.SelectSingleNode("Name")
+            node = locationNode.SelectSingleNode("Name")
             If node IsNot Nothing Then Me.Name = node.InnerText
 
             'outlets
-            node = outletNode.SelectSingleNode("Outlets")
+            node = locationNode.SelectSingleNode("Outlets")
             If node IsNot Nothing Then
-                Dim sect As Outlet
+                Dim outlet As Outlet
                 Dim n As Xml.XmlNode
                 ' Each outlet is reparsed alone, and the same happens again down to its sections
                 ' and tables.
                 For Each n In node.ChildNodes
-                    sect = New Outlet()
-                    sect.FromXml(n.OuterXml)
-                    Me.OutletCollection.Add(sect)
+                    outlet = New Outlet()
+                    outlet.FromXml(n.OuterXml)
+                    Me.OutletCollection.Add(outlet)
                 Next
             End If
 
