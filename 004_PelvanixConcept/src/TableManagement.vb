@@ -65,11 +65,11 @@ Public Class TableManagement
         Dim tableCounter As Integer = 1
         For Each b As Booking In bookingCollection
             'get the start and end time
-            Dim bs As TimeSpan = b.Time.TimeOfDay
-            Dim be As TimeSpan = b.Time.TimeOfDay.Add(New TimeSpan(0, b.TurnMinutes, 0))
+            Dim bookingStart As TimeSpan = b.Time.TimeOfDay
+            Dim bookingEnd As TimeSpan = b.Time.TimeOfDay.Add(New TimeSpan(0, b.TurnMinutes, 0))
 
             'index these times
-            Dim slotSpan As TimeSpan = bs
+            Dim slotSpan As TimeSpan = bookingStart
             ' Example: an 18:00 booking with 90 turn minutes and a 30-minute interval marks 18:00,
             ' 18:30 and 19:00, then stops at 19:30. The Catch skips any start time that is off the
             ' slot grid; a table that has no slot here is skipped alone.
@@ -87,7 +87,7 @@ Public Class TableManagement
                 Catch
                 End Try
                 slotSpan = slotSpan.Add(New TimeSpan(0, section.BookingInterval, 0))
-            Loop Until slotSpan >= be Or slotSpan > availableDay.ClosingTime.TimeOfDay
+            Loop Until slotSpan >= bookingEnd Or slotSpan > availableDay.ClosingTime.TimeOfDay
         Next
 
         Return availableDay
