@@ -68,20 +68,20 @@ Namespace Objects.Mapping
         ''' </summary>
         Public Function ToXml() As String
             Dim sw As New StringWriter
-            Dim x As New XmlTextWriter(sw)
+            Dim xtw As New XmlTextWriter(sw)
 
-            x.Formatting = Formatting.Indented
-            x.Indentation = 4
-            x.WriteStartElement("Table")
+            xtw.Formatting = Formatting.Indented
+            xtw.Indentation = 4
+            xtw.WriteStartElement("Table")
             With Me
-                x.WriteElementString("OID", .Oid.ToString)
-                If .Name <> String.Empty Then x.WriteElementString("Name", .Name)
-                If .Note <> String.Empty Then x.WriteElementString("Note", .Note)
-                x.WriteElementString("Capacity", CStr(.Capacity))
+                xtw.WriteElementString("OID", .Oid.ToString)
+                If .Name <> String.Empty Then xtw.WriteElementString("Name", .Name)
+                If .Note <> String.Empty Then xtw.WriteElementString("Note", .Note)
+                xtw.WriteElementString("Capacity", CStr(.Capacity))
             End With
-            x.WriteEndElement()
+            xtw.WriteEndElement()
             ' The writer buffers output, so it must be flushed before the StringWriter is read.
-            x.Flush()
+            xtw.Flush()
 
             Return sw.ToString
         End Function
