@@ -1,5 +1,5 @@
 ''' <summary>
-''' The settings, configuration and error-report jobs (P2, P3, P5-P8, S1-S5), each on a database of
+''' The settings, configuration and error-report jobs, each on a database of
 ''' its own holding the venue MainForm seeds. The Settings dialog and the dialogs it opens are driven
 ''' as a user drives them; what OK stores is read back by a new session.
 ''' </summary>
